@@ -1,0 +1,57 @@
+Partial Class frmNewmain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ContextMenuStrip3 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents StopToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lstdevice As System.Windows.Forms.ListView
+    Friend WithEvents clnDeviceName As System.Windows.Forms.ColumnHeader
+    Friend WithEvents clnIP As System.Windows.Forms.ColumnHeader
+    Friend WithEvents clnMac As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ContextMenuStrip4 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ShowToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpProvider1 As System.Windows.Forms.HelpProvider
+    Friend WithEvents DataGridViewProgressColumn1 As DataGridViewProgressColumn
+    Friend WithEvents SplitContainer5 As System.Windows.Forms.SplitContainer
+    Friend WithEvents btnView3 As System.Windows.Forms.Button
+    Friend WithEvents btnNew As System.Windows.Forms.Button
+    Friend WithEvents btnUpOne As System.Windows.Forms.Button
+    Friend WithEvents dgvResult As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeader1 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader2 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader3 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader4 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader5 As System.Windows.Forms.ColumnHeader
+    Private WithEvents imgREmoteImage As System.Windows.Forms.ImageList
+    Friend WithEvents mnuThumbnails As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tmrmail As System.Windows.Forms.Timer
+    Friend WithEvents clnSource As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents clnDest As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents clnProgress As DataGridViewProgressColumn
+    Friend WithEvents clnNextdate As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents clnTime As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents ID As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents clntype As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CultureManager1 As MyLocalisation.CultureManager
+    Friend WithEvents pnlAutoShut As System.Windows.Forms.Panel
+    Friend WithEvents grpAutoShut2 As System.Windows.Forms.GroupBox
+    Friend WithEvents lblAutoShut3 As System.Windows.Forms.Label
+    Friend WithEvents btnAutoShutConfirm As System.Windows.Forms.Button
+    Friend WithEvents cmbAutoShutHour As System.Windows.Forms.ComboBox
+    Friend WithEvents radAutoShut3 As System.Windows.Forms.RadioButton
+    Friend WithEvents radAutoShut2 As System.Windows.Forms.RadioButton
+    Friend WithEvents lblAutoShut2 As System.Windows.Forms.Label
+    Friend WithEvents grpAutoShut1 As System.Windows.Forms.GroupBox
+    Friend WithEvents lblAutoShut1 As System.Windows.Forms.Label
+    Friend WithEvents tmrAutoshut As System.Windows.Forms.Timer
+    Friend WithEvents BackgroundWorker1 As System.ComponentModel.BackgroundWorker
+    Friend WithEvents cmbAutoMin As System.Windows.Forms.ComboBox
+    Friend WithEvents lblAutoMin As System.Windows.Forms.Label
+    Friend WithEvents lblAutoHours As System.Windows.Forms.Label
+    Friend WithEvents tmrImageChange As System.Windows.Forms.Timer
+    Friend WithEvents tmrWebPageRefresh As System.Windows.Forms.Timer
+    Friend WithEvents pnlTop As System.Windows.Forms.Panel
+    Friend WithEvents btnAutoShut As System.Windows.Forms.Button
+    Friend WithEvents btnLanguageChange As System.Windows.Forms.Button
+    Friend WithEvents btnFTP As System.Windows.Forms.Button
+End Class

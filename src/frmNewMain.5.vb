@@ -2,7 +2,6 @@ Imports System.Management
 Imports System.ComponentModel
 Imports System.IO
 Imports System.io.Directory
-Imports System.io.FileInfo
 Imports System.Text
 Imports NxO
 Imports System.IO.DriveInfo
@@ -579,7 +578,7 @@ Partial Public Class frmNewmain
     End Sub
 
 
-    Private Sub expLV_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub expLV_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dgvResult.SelectedIndexChanged
 
 
     End Sub
@@ -645,8 +644,15 @@ Partial Public Class frmNewmain
         OpenNASControlPageToolStripMenuItem.Visible = False
     End Sub
 
-    Private Sub btnUpOne_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-
+    Private Sub btnUpOne_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUpOne.Click
+        ' From a drive's root, or with nothing loaded, the list goes back to the drives.
+        If dgvResult.Tag = "" Then Exit Sub
+        Dim parent As DirectoryInfo = New DirectoryInfo(dgvResult.Tag).Parent
+        If parent Is Nothing Then
+            fillDrive()
+        Else
+            Refreshdata(parent.FullName)
+        End If
     End Sub
     Private Sub mnuList_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 

@@ -15,7 +15,6 @@ Imports System.Text
 Imports NASMANAGER
 Imports ListNetView
 Imports System.Net.Mail
-Imports Interop.Vss
 Imports System.Management
 Imports System.Runtime.InteropServices
 Imports GetMac.VBGetMac
@@ -395,32 +394,7 @@ Partial Public Class frmNewmain
         ' Fixed local port 13210: the bind throws if another socket already holds it, and the rest
         ' of Load does not run.
         udpRDC = New UdpClient(13210)
-        ' The help file follows lang; any code other than the six listed falls back to the English
-        ' file.
-        If lang = "En" Then
-            Dim path_chm = Application.StartupPath + "\App_Help\ObtaZo NAS Manager_english.chm"
-            HelpProvider1.HelpNamespace = path_chm
-
-        ElseIf lang = "Ja" Then
-            Dim path_chm = Application.StartupPath + "\App_Help\ObtaZo NAS Manager_japanese.chm"
-            HelpProvider1.HelpNamespace = path_chm
-        ElseIf lang = "Zh" Then
-            Dim path_chm = Application.StartupPath + "\App_Help\ObtaZo NAS Manager_chinese.chm"
-            HelpProvider1.HelpNamespace = path_chm
-        ElseIf lang = "Fr" Then
-            Dim path_chm = Application.StartupPath + "\App_Help\ObtaZo NAS Manager_french.chm"
-            HelpProvider1.HelpNamespace = path_chm
-        ElseIf lang = "Es" Then
-            Dim path_chm = Application.StartupPath + "\App_Help\ObtaZo NAS Manager_spanish.chm"
-            HelpProvider1.HelpNamespace = path_chm
-        ElseIf lang = "De" Then
-            Dim path_chm = Application.StartupPath + "\App_Help\ObtaZo NAS Manager_german.chm"
-            HelpProvider1.HelpNamespace = path_chm
-
-        Else
-            Dim path_chm = Application.StartupPath + "\App_Help\ObtaZo NAS Manager_english.chm"
-            HelpProvider1.HelpNamespace = path_chm
-        End If
+        ApplyLanguage()
         ' Minutes 0 to 59 and hours 0 to 100. Selecting index 0 first leaves 0 h 0 min shown when
         ' no HOURS setting is loaded.
         For a = 0 To 59
@@ -433,17 +407,6 @@ Partial Public Class frmNewmain
         cmbAutoShutHour.SelectedIndex = 0
 
         GetAutoShutSetting()
-        ' Images are looked up by lang prefix; for example, lang "Ja" loads the resource
-        ' "Ja_search".
-        btnSearch.BackgroundImage = CType(resources1.GetObject(lang & "_search"), System.Drawing.Image)
-        btnSamba.BackgroundImage = CType(resources1.GetObject(lang & "_samba"), System.Drawing.Image)
-        btnFTP.BackgroundImage = CType(resources1.GetObject(lang & "_help"), System.Drawing.Image)
-        btnLanguageChange.BackgroundImage = CType(resources1.GetObject(lang & "_language"), System.Drawing.Image)
-        btnAutoShut.BackgroundImage = CType(resources1.GetObject(lang & "_auto_shutdown"), System.Drawing.Image)
-        ' Called directly with Nothing arguments to set the normal, non-hover image on
-        ' btnAutoShut.
-        btnAutoShut_MouseLeave(Nothing, Nothing)
-
         Dim nHost As String = System.Net.Dns.GetHostName()
 
         ' Get the ip info from the host name
@@ -517,6 +480,49 @@ Partial Public Class frmNewmain
         ' The Uri constructor throws if uriString is Nothing or not an absolute URI, after all the
         ' setup above has run.
         Dim pageUri As New Uri(uriString)
+    End Sub
+
+    ''' <summary>
+    ''' Sets what follows lang: the help file and the top buttons' images. Load and the language
+    ''' button call it.
+    ''' </summary>
+    Private Sub ApplyLanguage()
+        ' The help file follows lang; any code other than the six listed falls back to the English
+        ' file.
+        If lang = "En" Then
+            Dim path_chm = Application.StartupPath + "\App_Help\ObtaZo NAS Manager_english.chm"
+            HelpProvider1.HelpNamespace = path_chm
+
+        ElseIf lang = "Ja" Then
+            Dim path_chm = Application.StartupPath + "\App_Help\ObtaZo NAS Manager_japanese.chm"
+            HelpProvider1.HelpNamespace = path_chm
+        ElseIf lang = "Zh" Then
+            Dim path_chm = Application.StartupPath + "\App_Help\ObtaZo NAS Manager_chinese.chm"
+            HelpProvider1.HelpNamespace = path_chm
+        ElseIf lang = "Fr" Then
+            Dim path_chm = Application.StartupPath + "\App_Help\ObtaZo NAS Manager_french.chm"
+            HelpProvider1.HelpNamespace = path_chm
+        ElseIf lang = "Es" Then
+            Dim path_chm = Application.StartupPath + "\App_Help\ObtaZo NAS Manager_spanish.chm"
+            HelpProvider1.HelpNamespace = path_chm
+        ElseIf lang = "De" Then
+            Dim path_chm = Application.StartupPath + "\App_Help\ObtaZo NAS Manager_german.chm"
+            HelpProvider1.HelpNamespace = path_chm
+
+        Else
+            Dim path_chm = Application.StartupPath + "\App_Help\ObtaZo NAS Manager_english.chm"
+            HelpProvider1.HelpNamespace = path_chm
+        End If
+        ' Images are looked up by lang prefix; for example, lang "Ja" loads the resource
+        ' "Ja_search".
+        btnSearch.BackgroundImage = CType(resources1.GetObject(lang & "_search"), System.Drawing.Image)
+        btnSamba.BackgroundImage = CType(resources1.GetObject(lang & "_samba"), System.Drawing.Image)
+        btnFTP.BackgroundImage = CType(resources1.GetObject(lang & "_help"), System.Drawing.Image)
+        btnLanguageChange.BackgroundImage = CType(resources1.GetObject(lang & "_language"), System.Drawing.Image)
+        btnAutoShut.BackgroundImage = CType(resources1.GetObject(lang & "_auto_shutdown"), System.Drawing.Image)
+        ' Called directly with Nothing arguments to set the normal, non-hover image on
+        ' btnAutoShut.
+        btnAutoShut_MouseLeave(Nothing, Nothing)
     End Sub
 
     Private Sub btnAutoShut_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnAutoShut.MouseEnter
@@ -732,7 +738,7 @@ Partial Public Class frmNewmain
 
 #End Region
 
-    Private Sub btnView3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-
+    Private Sub btnView3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnView3.Click
+        viewMenu.Show(btnView3, New Point(0, btnView3.Height))
     End Sub
 End Class

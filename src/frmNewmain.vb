@@ -8,7 +8,6 @@ Imports SybeRex.Shares
 Imports SybeRex.Device
 Imports SybeRex.Util
 Imports SybeRex.HotSyncs
-Imports Interop.VSS
 Imports TabPages
 Imports System.Environment
 Imports System.Drawing.SystemIcons

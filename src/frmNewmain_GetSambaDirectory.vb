@@ -101,8 +101,25 @@ Partial Public Class frmNewmain
     End Sub
 
 
-    Private Sub expLV_AfterLabelEdit(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LabelEditEventArgs)
-
+    ''' <summary>
+    ''' Renames Oldname, set when the edit began, to the new label inside the listed folder. An
+    ''' empty or unchanged label, or a failed rename, cancels the edit.
+    ''' </summary>
+    Private Sub expLV_AfterLabelEdit(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LabelEditEventArgs) Handles dgvResult.AfterLabelEdit
+        Try
+            If e.Label = "" Or e.Label = Oldname Then
+                e.CancelEdit = True
+            ElseIf Directory.Exists(dgvResult.Tag & "\" & Oldname) Then
+                Directory.Move(dgvResult.Tag & "\" & Oldname, dgvResult.Tag & "\" & e.Label)
+            Else
+                File.Move(dgvResult.Tag & "\" & Oldname, dgvResult.Tag & "\" & e.Label)
+            End If
+        Catch ex As Exception
+            e.CancelEdit = True
+            MessageBox.Show(ex.Message, resources1.GetString("s0050"))
+        End Try
+        dgvResult.LabelEdit = False
+        Refreshdata(dgvResult.Tag)
     End Sub
 
     ''' <summary>
@@ -162,7 +179,7 @@ Partial Public Class frmNewmain
                 dgvResult.Items.Clear()
                 dir = New DirectoryInfo(pathname)
                 ' Records the listed path on the list view.
-                dgvResult.Tag = pathname
+                dgvResult.Tag = dir.FullName
                 ff = False
                 dirs = dir.GetDirectories
                 For Each dirN In dirs
@@ -171,7 +188,7 @@ Partial Public Class frmNewmain
                     If dirN.Attributes = FileAttributes.Directory Then
                         ' Row layout shared with AddRow: name, parent path, size, type and
                         ' modified time; folders have empty size and time and the type "Folder".
-                        rw = New String(4) {dirN.Name, dirN.FullName.Substring(0, dirN.FullName.LastIndexOf("\")), "", "Folder", ""}
+                        rw = New String(4) {dirN.Name, dirN.FullName.Substring(0, dirN.FullName.LastIndexOf(Path.DirectorySeparatorChar)), "", "Folder", ""}
                         AddRow(rw)
                         Application.DoEvents()
                     End If
@@ -185,7 +202,7 @@ Partial Public Class frmNewmain
                     ' files without an extension.
                     extension = GetMIMEType(filN.FullName)
                     If extension = "" Then extension = "File"
-                    rw1 = New String(4) {filN.Name, filN.FullName.Substring(0, filN.FullName.LastIndexOf("\")), filN.Length, extension, filN.LastWriteTime.ToString}
+                    rw1 = New String(4) {filN.Name, filN.FullName.Substring(0, filN.FullName.LastIndexOf(Path.DirectorySeparatorChar)), filN.Length, extension, filN.LastWriteTime.ToString}
                     AddRow(rw1)
                     Application.DoEvents()
 
@@ -390,7 +407,7 @@ ByVal DestinationPath As String)
     End Sub
 
 
-    Private Sub expLV_DragEnter(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs)
+    Private Sub expLV_DragEnter(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles dgvResult.DragEnter
         ' A drag is accepted, as a move, only when it carries a string array.
         If e.Data.GetDataPresent(GetType(String())) Then
             e.Effect = DragDropEffects.Move
@@ -400,23 +417,30 @@ ByVal DestinationPath As String)
 
     End Sub
 
-    Private Sub expLV_DragLeave(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub expLV_DragLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dgvResult.DragLeave
         Cursor = Cursors.Arrow
     End Sub
 
-    Private Sub expLV_DragOver(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs)
+    Private Sub expLV_DragOver(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles dgvResult.DragOver
         Cursor = Cursors.Hand
     End Sub
 
-    Private Sub expLV_GiveFeedback(ByVal sender As System.Object, ByVal e As System.Windows.Forms.GiveFeedbackEventArgs)
+    Private Sub expLV_GiveFeedback(ByVal sender As System.Object, ByVal e As System.Windows.Forms.GiveFeedbackEventArgs) Handles dgvResult.GiveFeedback
         ' Custom cursor feedback: the default drag cursors are turned off and the hand cursor is
         ' shown instead.
         e.UseDefaultCursors = False
         Cursor = Cursors.Hand
     End Sub
 
-    Private Sub expLV_ItemDrag(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ItemDragEventArgs)
-
+    ''' <summary>
+    ''' Drags the full paths of the selected rows as a String(); a device page takes the drop.
+    ''' </summary>
+    Private Sub expLV_ItemDrag(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ItemDragEventArgs) Handles dgvResult.ItemDrag
+        Dim paths(dgvResult.SelectedItems.Count - 1) As String
+        For i As Integer = 0 To dgvResult.SelectedItems.Count - 1
+            paths(i) = dgvResult.SelectedItems(i).SubItems(1).Text
+        Next
+        dgvResult.DoDragDrop(paths, DragDropEffects.Move)
     End Sub
 
     Private Sub ctlTabPages_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ctlTabPages.Click

@@ -66,6 +66,7 @@ Partial Public Class frmNewmain
             ' entry, ms is Nothing, ReadByte throws, and the outer Catch ends the paste without
             ' any message.
             Dim ms As System.IO.MemoryStream = CType(dataOjb.GetData("Preferred DropEffect", True), System.IO.MemoryStream)
+            ms.Position = 0
             Dim flag As Integer = ms.ReadByte
             ' Only 2, which the code treats as cut, and 5, treated as copy, are handled. Any other
             ' value ends the paste with nothing queued.

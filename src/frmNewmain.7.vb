@@ -5,6 +5,23 @@ Imports System.Configuration
 Partial Public Class frmNewmain
     Inherits System.Windows.Forms.Form
 
+    Private closingNow As Boolean
+
+    ''' <summary>
+    ''' Raises FormClosing one at a time. Mono's Application.Exit, unlike .NET's, does not ignore a
+    ''' call made while it closes the forms, so the Application.Exit in FormClosing recursed until
+    ''' the stack overflowed.
+    ''' </summary>
+    Protected Overrides Sub OnFormClosing(ByVal e As FormClosingEventArgs)
+        If closingNow Then Exit Sub
+        closingNow = True
+        Try
+            MyBase.OnFormClosing(e)
+        Finally
+            closingNow = False
+        End Try
+    End Sub
+
     Private Sub btnAutoShut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAutoShut.Click
         pnlSearch.Visible = False
         pnlSamba.Visible = False
@@ -50,7 +67,15 @@ Partial Public Class frmNewmain
             MessageBox.Show(ex.Message, resources1.GetString("s0050"))
             Exit Sub
         End Try
-        RefreshDataThread(dgvResult.Tag)
+        ' Lists on the worker after any running listing (a pending rename ends with one), so two
+        ' listings never fill the list at once; the rename that listing ends is dropped.
+        Do While BackgroundWorker1.IsBusy
+            Application.DoEvents()
+        Loop
+        Refreshdata(dgvResult.Tag)
+        Do While BackgroundWorker1.IsBusy
+            Application.DoEvents()
+        Loop
         For Each item As ListViewItem In dgvResult.Items
             If item.Text = name Then
                 dgvResult.SelectedItems.Clear()

@@ -21,6 +21,13 @@ Public Class BackupSettings
         nudMinute.Value = Date.Now.Minute
     End Sub
 
+    ''' <summary>
+    ''' Lets go of the message boxes Mono made owned forms of this dialog, as frmLogin does.
+    ''' </summary>
+    Private Sub BackupSettings_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
+        Array.ForEach(OwnedForms, Sub(f) f.Owner = Nothing)
+    End Sub
+
     Private Sub cboType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboType.SelectedIndexChanged, cboFrequency.SelectedIndexChanged
         cboDirection.Enabled = (cboType.SelectedIndex = 1)
         nudDays.Enabled = (Frequencies(cboFrequency.SelectedIndex) = "SelDay")

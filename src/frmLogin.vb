@@ -22,6 +22,14 @@ Public Class frmLogin
     End Sub
 
     ''' <summary>
+    ''' Under Mono a message box shown over this dialog becomes its owned form; letting those go when
+    ''' it closes keeps the finalizer of the undisposed dialog from laying it out after its font is gone.
+    ''' </summary>
+    Private Sub frmLogin_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
+        Array.ForEach(OwnedForms, Sub(f) f.Owner = Nothing)
+    End Sub
+
+    ''' <summary>
     ''' Runs net.exe hidden with the given arguments and waits for it; output receives its standard
     ''' output followed by its error output. True when net.exe exits with 0, False when it fails
     ''' or cannot be started.

@@ -67,7 +67,8 @@ Public Class hotSync
             Dim target As String = toFolder & sourceFile.Substring(fromFolder.Length)
             ' Newer by more than 2 s: file systems keep write times at different precisions.
             If Not File.Exists(target) OrElse (File.GetLastWriteTimeUtc(sourceFile) - File.GetLastWriteTimeUtc(target)).TotalSeconds > 2 Then
-                Directory.CreateDirectory(Path.GetDirectoryName(target))
+                ' Cut at the last separator: Mono's GetDirectoryName makes \\host\share\x/y into \\host/share/x, which it rejects.
+                Directory.CreateDirectory(target.Substring(0, target.LastIndexOfAny({"\"c, "/"c})))
                 BackupItem.CopyFile(sourceFile, target, Nothing, Function() m_bStop)
             End If
         Next

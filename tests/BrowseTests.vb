@@ -59,18 +59,27 @@ Public Class BrowseTests
         File.WriteAllText(Path.Combine(Shares, "users"), "alice:secret" & vbLf)
         Try
             Using h As New Harness(setup:=Device)
-                Dim logins As Integer
+                Dim passwords As New Queue(Of String)({"wrong", "secret"})
+                Dim trying As Boolean
                 h.OnDialog = Sub(f)
                                  Dim login As frmLogin = TryCast(f, frmLogin)
-                                 If login Is Nothing OrElse logins > 0 Then Exit Sub
-                                 logins += 1
+                                 If login Is Nothing OrElse trying OrElse passwords.Count = 0 Then Exit Sub
+                                 trying = True
+                                 h.WatchLayout(login)
                                  login.txtUser.Text = "alice"
-                                 login.txtPassword.Text = "secret"
-                                 login.btnOK.PerformClick()
+                                 login.txtPassword.Text = passwords.Dequeue()
+                                 ' Clicked outside the dialog watcher's tick, so the watcher can answer net's message.
+                                 login.BeginInvoke(Sub()
+                                                       login.btnOK.PerformClick()
+                                                       trying = False
+                                                   End Sub)
                              End Sub
                 Connect(h)
-                Assert.Equal(1, logins)
-                Assert.Equal({Message(h, "s0010") & vbCrLf & Message(h, "s0011")}, h.Messages)
+                Assert.Empty(passwords)
+                Assert.Equal(2, h.Messages.Count)
+                Assert.Equal(Message(h, "s0010") & vbCrLf & Message(h, "s0011"), h.Messages(0))
+                Assert.Contains("password is not correct", h.Messages(1))
+                Assert.Equal(0, h.CollectGarbage())
             End Using
         Finally
             File.Delete(Path.Combine(Shares, "users"))

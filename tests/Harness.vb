@@ -18,6 +18,7 @@ Public Class Harness
     Public Answer As DialogResult = DialogResult.Yes
     Public OnDialog As Action(Of Form)
     Private ReadOnly watcher As New System.Windows.Forms.Timer With {.Interval = 50}
+    Private offThreadLayouts As Integer
 
     Public Sub New(Optional ByVal show As Boolean = True, Optional ByVal setup As String = Nothing, Optional ByVal dbPath As String = Nothing)
         Me.DbPath = If(dbPath, Path.Combine(Path.GetTempPath(), "syberex-test-" & Guid.NewGuid.ToString("N") & ".db"))
@@ -64,6 +65,28 @@ Public Class Harness
             Thread.Sleep(10)
         End While
         Return condition()
+    End Function
+
+    ''' <summary>
+    ''' Counts the dialog's layouts off the UI thread: the finalizer of a closed dialog laying it out
+    ''' after its font is finalized ends the program.
+    ''' </summary>
+    Public Sub WatchLayout(ByVal dialog As Form)
+        Dim ui As Thread = Thread.CurrentThread
+        AddHandler dialog.Layout, Sub(sender, e) If Thread.CurrentThread IsNot ui Then Interlocked.Increment(offThreadLayouts)
+    End Sub
+
+    ''' <summary>
+    ''' Collects garbage and runs the finalizers a few times, as the program's idle minutes would;
+    ''' returns how often the watched dialogs were laid out off the UI thread.
+    ''' </summary>
+    Public Function CollectGarbage() As Integer
+        For i As Integer = 1 To 5
+            GC.Collect()
+            GC.WaitForPendingFinalizers()
+            Pump(0.1)
+        Next
+        Return offThreadLayouts
     End Function
 
     ''' <summary>Calls one of the form's private methods or handlers.</summary>

@@ -107,14 +107,26 @@ Public Class TransferTests
                 h.Form.ctlTabPages.Add(New TabPages.TabPage("SYBERNAS", New myNasControl With {.HostName = "SYBERNAS", .IP = "10.77.0.2"}, "10.77.0.2"))
                 h.Form.pnlSearch.Visible = False
                 h.Form.pnlSamba.Visible = True
+                Dim settings As BackupSettings = Nothing
                 h.OnDialog = Sub(f)
                                  h.OnDialog = Nothing
-                                 Dim settings As BackupSettings = f
-                                 settings.txtSource.Text = src
+                                 settings = f
+                                 h.WatchLayout(settings)
                                  settings.txtDestination.Text = "\\10.77.0.2\public\" & Path.GetFileName(nas)
-                                 settings.btnSave.PerformClick()
+                                 ' Clicked outside the dialog watcher's tick, so the watcher can answer the message box.
+                                 settings.BeginInvoke(Sub()
+                                                          settings.btnSave.PerformClick()
+                                                          settings.txtSource.Text = src
+                                                          settings.btnSave.PerformClick()
+                                                      End Sub)
                              End Sub
                 h.Form.btnSchdule.PerformClick()
+                Assert.Equal({"Please enter the source folder."}, h.Messages)
+                ' Mono's DateTimePicker keeps the closed dialog reachable, so its finalizer does not run
+                ' here: the message box it would let go of must be gone already.
+                Assert.Empty(settings.OwnedForms)
+                Assert.Equal(0, h.CollectGarbage())
+                h.Messages.Clear()
                 Dim saved As DataRow = Harness.Sql("select rundate, runtime, FrequncyType from tbl_Backup").Rows(0)
                 Assert.Equal({Date.Now.ToShortDateString, Date.Now.ToString("H:mm"), "Daily"}, saved.ItemArray)
                 h.CallPrivate("tmrAdvancebackup_Tick", h.Form.tmrAdvancebackup, EventArgs.Empty)
@@ -134,11 +146,11 @@ Public Class TransferTests
     Public Sub ScheduledHotSyncRunsOnItsTimer()
         AwayFromMinuteEnd()
         Dim nas As String = NewFolder(Path.Combine(Shares, "public"))
-        Dim dst As String = NewFolder(Path.GetTempPath())
+        Dim dst As String = Path.Combine(Shares, "public", "sync-" & Guid.NewGuid.ToString("N"))
         Try
             File.WriteAllText(Path.Combine(nas, "list.txt"), "list")
             Dim setup As String = String.Format("insert into tbl_hotsync(SourcePath,DestinationPath,Direction,Action,FrequncyType,rundate,runtime,status) values('{0}','{1}','Source to Destination','Scheduled','Daily','{2}','{3}','Y')",
-                                                "\\10.77.0.2\public\" & Path.GetFileName(nas), dst, Date.Now.ToShortDateString, Date.Now.ToString("H:mm"))
+                                                "\\10.77.0.2\public\" & Path.GetFileName(nas), "\\10.77.0.2\public\" & Path.GetFileName(dst), Date.Now.ToShortDateString, Date.Now.ToString("H:mm"))
             Using h As New Harness(setup:=setup)
                 h.Form.tnrHotSync.Stop()
                 h.CallPrivate("tnrHotSync_Tick", h.Form.tnrHotSync, EventArgs.Empty)

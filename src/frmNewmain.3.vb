@@ -241,6 +241,7 @@ Partial Public Class frmNewmain
                     e.Cancel = True
                     shutdown = False
                 Else
+                    NotifyIcon1.Dispose()
                     ' Closing udp1 makes the blocking Receive in listenStorlink throw, which ends
                     ' its loop.
                     If Not udp Is Nothing Then

@@ -67,8 +67,14 @@ Public Class SettingsTests
                 Assert.False(h.Form.Visible)
                 Assert.False(shutdown)
                 h.Answer = DialogResult.Yes
+                Dim iconGone As Boolean = False
+                AddHandler h.Form.NotifyIcon1.Disposed, Sub() iconGone = True
+                ' Added after the form's own handler, so it sees what Exit with Yes has left.
+                Dim goneWhenClosing As Boolean = False
+                AddHandler h.Form.FormClosing, Sub() goneWhenClosing = iconGone
                 h.Form.ToolStripMenuItem2.PerformClick()
                 Assert.True(h.Form.IsDisposed)
+                Assert.True(goneWhenClosing)
             Finally
                 shutdown = False
             End Try

@@ -5,7 +5,6 @@
 Public Class BrowseTests
 
     Private Const Device As String = "insert into tbl_SearchedDevice values('SYBERNAS','10.77.0.2','00-50-C2-2B-D0-01')"
-    Private Shared ReadOnly Shares As String = If(Environment.GetEnvironmentVariable("SYBEREX_SHARES"), "/tmp/syberex-nas/shares")
 
     Private Shared Function Connect(ByVal h As Harness) As myNasControl
         h.Form.lstdevice.Items(0).Selected = True
@@ -15,15 +14,6 @@ Public Class BrowseTests
         Assert.True(Harness.WaitFor(Function() page.lstShares.Items.Count = 2))
         Assert.Equal({"media", "public"}, page.lstShares.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).OrderBy(Function(s) s))
         Return page
-    End Function
-
-    ''' <summary>A fresh folder in the public share; returns its local path.</summary>
-    Private Shared Function NewShareFolder() As String
-        Return Directory.CreateDirectory(Path.Combine(Shares, "public", "t-" & Guid.NewGuid.ToString("N"))).FullName
-    End Function
-
-    Private Shared Function Unc(ByVal folder As String) As String
-        Return "\\10.77.0.2\public\" & Path.GetFileName(folder)
     End Function
 
     Private Shared Function Rows(ByVal h As Harness) As String()
@@ -39,10 +29,6 @@ Public Class BrowseTests
         Return h.Form.dgvResult.Items.Cast(Of ListViewItem).First(Function(i) i.Text = name)
     End Function
 
-    Private Shared Function Message(ByVal h As Harness, ByVal key As String) As String
-        Return CType(h.Field("resources1"), ComponentModel.ComponentResourceManager).GetString(key)
-    End Function
-
     <Fact>
     Public Sub ConnectOpensAPageWithTheShares()
         Using h As New Harness(setup:=Device)
@@ -56,7 +42,7 @@ Public Class BrowseTests
     Public Sub ConnectAsksForALoginWhenTheSharesNeedOne()
         Dim output As String = ""
         frmLogin.RunNet("use * /delete /y", output)
-        File.WriteAllText(Path.Combine(Shares, "users"), "alice:secret" & vbLf)
+        File.WriteAllText(Path.Combine(Harness.Shares, "users"), "alice:secret" & vbLf)
         Try
             Using h As New Harness(setup:=Device)
                 Dim passwords As New Queue(Of String)({"wrong", "secret"})
@@ -77,12 +63,12 @@ Public Class BrowseTests
                 Connect(h)
                 Assert.Empty(passwords)
                 Assert.Equal(2, h.Messages.Count)
-                Assert.Equal(Message(h, "s0010") & vbCrLf & Message(h, "s0011"), h.Messages(0))
+                Assert.Equal(h.Text("s0010") & vbCrLf & h.Text("s0011"), h.Messages(0))
                 Assert.Contains("password is not correct", h.Messages(1))
                 Assert.Equal(0, h.CollectGarbage())
             End Using
         Finally
-            File.Delete(Path.Combine(Shares, "users"))
+            File.Delete(Path.Combine(Harness.Shares, "users"))
             frmLogin.RunNet("use * /delete /y", output)
         End Try
     End Sub
@@ -97,13 +83,13 @@ Public Class BrowseTests
             Dim second As myNasControl = h.Form.ctlTabPages(0).Control
             Assert.NotSame(first, second)
             Assert.True(Harness.WaitFor(Function() second.lstShares.Items.Count = 2))
-            Assert.Equal({Message(h, "s0020"), Message(h, "s0061")}, h.Messages)
+            Assert.Equal({h.Text("s0020"), h.Text("s0061")}, h.Messages)
         End Using
     End Sub
 
     <Fact>
     Public Sub BrowseShareFolderUpOneAndDrives()
-        Dim folder As String = NewShareFolder()
+        Dim folder As String = Harness.NewShareFolder()
         Directory.CreateDirectory(Path.Combine(folder, "sub"))
         File.WriteAllText(Path.Combine(folder, "a.txt"), "hello")
         Try
@@ -140,10 +126,10 @@ Public Class BrowseTests
 
     <Fact>
     Public Sub NewFolderIsMadeNumberedAndEntersRename()
-        Dim folder As String = NewShareFolder()
+        Dim folder As String = Harness.NewShareFolder()
         Try
             Using h As New Harness(setup:=Device)
-                h.Form.Refreshdata(Unc(folder))
+                h.Form.Refreshdata(Harness.Unc(folder))
                 Assert.True(Shows(h))
                 h.Form.NewFolderToolStripMenuItem.PerformClick()
                 Assert.True(Directory.Exists(Path.Combine(folder, "New Folder")))
@@ -162,11 +148,11 @@ Public Class BrowseTests
 
     <Fact>
     Public Sub RenameMovesTheFileAndRefusesAnEmptyName()
-        Dim folder As String = NewShareFolder()
+        Dim folder As String = Harness.NewShareFolder()
         File.WriteAllText(Path.Combine(folder, "old.txt"), "x")
         Try
             Using h As New Harness(setup:=Device)
-                h.Form.Refreshdata(Unc(folder))
+                h.Form.Refreshdata(Harness.Unc(folder))
                 Assert.True(Shows(h, "old.txt"))
                 Row(h, "old.txt").Selected = True
                 Row(h, "old.txt").Focused = True
@@ -191,18 +177,18 @@ Public Class BrowseTests
 
     <Fact>
     Public Sub DeleteRemovesTheSelectionOnlyWhenConfirmed()
-        Dim folder As String = NewShareFolder()
+        Dim folder As String = Harness.NewShareFolder()
         File.WriteAllText(Path.Combine(Directory.CreateDirectory(Path.Combine(folder, "d")).FullName, "inner.txt"), "x")
         File.WriteAllText(Path.Combine(folder, "f.txt"), "x")
         Try
             Using h As New Harness(setup:=Device)
-                h.Form.Refreshdata(Unc(folder))
+                h.Form.Refreshdata(Harness.Unc(folder))
                 Assert.True(Shows(h, "d", "f.txt"))
                 Row(h, "d").Selected = True
                 Row(h, "f.txt").Selected = True
                 h.Answer = DialogResult.No
                 h.Form.ToolStripMenuItem1.PerformClick()
-                Assert.Equal({Message(h, "s0016")}, h.Messages)
+                Assert.Equal({h.Text("s0016")}, h.Messages)
                 Assert.True(Directory.Exists(Path.Combine(folder, "d")) AndAlso File.Exists(Path.Combine(folder, "f.txt")))
 
                 h.Answer = DialogResult.Yes

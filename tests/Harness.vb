@@ -12,6 +12,8 @@ Imports System.Threading
 Public Class Harness
     Implements IDisposable
 
+    ''' <summary>The NAS stand-in's share folders; \\10.77.0.2\public is the public one.</summary>
+    Public Shared ReadOnly Shares As String = If(Environment.GetEnvironmentVariable("SYBEREX_SHARES"), "/tmp/syberex-nas/shares")
     Public ReadOnly Form As frmNewmain
     Public ReadOnly Messages As New List(Of String)
     Public ReadOnly DbPath As String
@@ -49,11 +51,7 @@ Public Class Harness
 
     ''' <summary>Pumps the form's messages for the given time.</summary>
     Public Shared Sub Pump(ByVal seconds As Double)
-        Dim until As Date = Date.Now.AddSeconds(seconds)
-        While Date.Now < until
-            Application.DoEvents()
-            Thread.Sleep(10)
-        End While
+        WaitFor(Function() False, seconds)
     End Sub
 
     ''' <summary>Pumps until the condition holds; False when it did not within the time.</summary>
@@ -87,6 +85,25 @@ Public Class Harness
             Pump(0.1)
         Next
         Return offThreadLayouts
+    End Function
+
+    Public Shared Function NewFolder(ByVal parent As String) As String
+        Return Directory.CreateDirectory(Path.Combine(parent, "test-" & Guid.NewGuid.ToString("N"))).FullName
+    End Function
+
+    ''' <summary>A fresh folder in the public share; returns its local path.</summary>
+    Public Shared Function NewShareFolder() As String
+        Return NewFolder(Path.Combine(Shares, "public"))
+    End Function
+
+    ''' <summary>The path the program uses for a folder of the public share.</summary>
+    Public Shared Function Unc(ByVal folder As String) As String
+        Return "\\10.77.0.2\public\" & Path.GetFileName(folder)
+    End Function
+
+    ''' <summary>The form's resource text for key.</summary>
+    Public Function Text(ByVal key As String) As String
+        Return Form.resources1.GetString(key)
     End Function
 
     ''' <summary>Calls one of the form's private methods or handlers.</summary>

@@ -15,10 +15,6 @@ Public Class SettingsTests
         Return Harness.Sql(query).Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray)).ToArray()
     End Function
 
-    Private Shared Function Text(ByVal h As Harness, ByVal key As String) As String
-        Return h.Form.resources1.GetString(key)
-    End Function
-
     <Fact>
     Public Sub AutoShutdownSettingIsSaved()
         Using h As New Harness()
@@ -29,7 +25,7 @@ Public Class SettingsTests
             h.Form.cmbAutoMin.SelectedIndex = 30
             h.Form.btnAutoShutConfirm.PerformClick()
             Assert.Equal({"HOURS|2|30"}, Rows("select * from tbl_AutoShut"))
-            Assert.Equal({Text(h, "s0052")}, h.Messages)
+            Assert.Equal({h.Text("s0052")}, h.Messages)
             h.Form.radAutoShut3.Checked = True
             h.Form.btnAutoShutConfirm.PerformClick()
             Assert.Equal({"DISABLE|0|0"}, Rows("select * from tbl_AutoShut"))
@@ -48,7 +44,7 @@ Public Class SettingsTests
             Finally
                 Console.SetOut(stdout)
             End Try
-            Assert.Equal({Text(h, "s0056")}, h.Messages)
+            Assert.Equal({h.Text("s0056")}, h.Messages)
             Assert.Equal("Win32Shutdown(12, 0)", output.ToString().Trim())
             Assert.False(h.Form.tmrAutoshut.Enabled)
         End Using
@@ -60,10 +56,10 @@ Public Class SettingsTests
             Try
                 h.Form.Close()
                 Assert.False(h.Form.Visible)
-                Assert.Equal(Text(h, "s0021"), h.Form.NotifyIcon1.BalloonTipText)
+                Assert.Equal(h.Text("s0021"), h.Form.NotifyIcon1.BalloonTipText)
                 h.Answer = DialogResult.No
                 h.Form.ToolStripMenuItem2.PerformClick()
-                Assert.Equal({Text(h, "s0003")}, h.Messages)
+                Assert.Equal({h.Text("s0003")}, h.Messages)
                 Assert.False(h.Form.Visible)
                 Assert.False(shutdown)
                 h.Answer = DialogResult.Yes
@@ -95,7 +91,7 @@ Public Class SettingsTests
                 Assert.Equal(balloon Is Nothing, h.Form.IsDisposed)
                 If balloon IsNot Nothing Then
                     Assert.False(h.Form.Visible)
-                    Assert.Equal(Text(h, balloon), h.Form.NotifyIcon1.BalloonTipText)
+                    Assert.Equal(h.Text(balloon), h.Form.NotifyIcon1.BalloonTipText)
                 End If
                 Assert.Empty(h.Messages)
                 ' Only the auto-shutdown branch leaves an Exit request standing.
@@ -121,7 +117,7 @@ Public Class SettingsTests
                         Assert.NotEqual(english, h.Form.btnSearch.Text)
                         Assert.Equal(h.Form.resources1.GetString("btnSearch.Text", ja), h.Form.btnSearch.Text)
                         Assert.Equal(h.Form.resources1.GetString("ConnectToNASToolStripMenuItem.Text", ja), h.Form.ConnectToNASToolStripMenuItem.Text)
-                        Assert.Equal("SybeRex", Text(h, "s0050"))
+                        Assert.Equal("SybeRex", h.Text("s0050"))
                     End If
                 Next
                 Assert.Equal(english, h.Form.btnSearch.Text)

@@ -4,12 +4,6 @@
 ''' </summary>
 Public Class TransferTests
 
-    Private Shared ReadOnly Shares As String = If(Environment.GetEnvironmentVariable("SYBEREX_SHARES"), "/tmp/syberex-nas/shares")
-
-    Private Shared Function NewFolder(ByVal parent As String) As String
-        Return Directory.CreateDirectory(Path.Combine(parent, "test-" & Guid.NewGuid.ToString("N"))).FullName
-    End Function
-
     Private Shared Sub Remove(ParamArray folders() As String)
         For Each folder As String In folders
             If Directory.Exists(folder) Then Directory.Delete(folder, True)
@@ -43,7 +37,7 @@ Public Class TransferTests
     <InlineData(False)>
     <InlineData(True)>
     Public Sub PasteCopiesOrMovesWithProgress(ByVal cut As Boolean)
-        Dim root As String = NewFolder(Path.GetTempPath())
+        Dim root As String = Harness.NewFolder(Path.GetTempPath())
         Try
             Dim src As String = Directory.CreateDirectory(Path.Combine(root, "src")).FullName
             Dim dst As String = Directory.CreateDirectory(Path.Combine(root, "dst")).FullName
@@ -71,7 +65,7 @@ Public Class TransferTests
 
     <Fact>
     Public Sub StopEndsATransferWithoutCompletion()
-        Dim root As String = NewFolder(Path.GetTempPath())
+        Dim root As String = Harness.NewFolder(Path.GetTempPath())
         Try
             Dim src As String = Directory.CreateDirectory(Path.Combine(root, "src")).FullName
             Dim dst As String = Directory.CreateDirectory(Path.Combine(root, "dst")).FullName
@@ -98,8 +92,8 @@ Public Class TransferTests
     <Fact>
     Public Sub ScheduledBackupRunsOnItsTimer()
         AwayFromMinuteEnd()
-        Dim src As String = NewFolder(Path.GetTempPath())
-        Dim nas As String = NewFolder(Path.Combine(Shares, "public"))
+        Dim src As String = Harness.NewFolder(Path.GetTempPath())
+        Dim nas As String = Harness.NewShareFolder()
         Try
             File.WriteAllText(Path.Combine(src, "report.txt"), "report")
             Using h As New Harness
@@ -112,7 +106,7 @@ Public Class TransferTests
                                  h.OnDialog = Nothing
                                  settings = f
                                  h.WatchLayout(settings)
-                                 settings.txtDestination.Text = "\\10.77.0.2\public\" & Path.GetFileName(nas)
+                                 settings.txtDestination.Text = Harness.Unc(nas)
                                  ' Clicked outside the dialog watcher's tick, so the watcher can answer the message box.
                                  settings.BeginInvoke(Sub()
                                                           settings.btnSave.PerformClick()
@@ -145,12 +139,12 @@ Public Class TransferTests
     <Fact>
     Public Sub ScheduledHotSyncRunsOnItsTimer()
         AwayFromMinuteEnd()
-        Dim nas As String = NewFolder(Path.Combine(Shares, "public"))
-        Dim dst As String = Path.Combine(Shares, "public", "sync-" & Guid.NewGuid.ToString("N"))
+        Dim nas As String = Harness.NewShareFolder()
+        Dim dst As String = Path.Combine(Harness.Shares, "public", "sync-" & Guid.NewGuid.ToString("N"))
         Try
             File.WriteAllText(Path.Combine(nas, "list.txt"), "list")
             Dim setup As String = String.Format("insert into tbl_hotsync(SourcePath,DestinationPath,Direction,Action,FrequncyType,rundate,runtime,status) values('{0}','{1}','Source to Destination','Scheduled','Daily','{2}','{3}','Y')",
-                                                "\\10.77.0.2\public\" & Path.GetFileName(nas), "\\10.77.0.2\public\" & Path.GetFileName(dst), Date.Now.ToShortDateString, Date.Now.ToString("H:mm"))
+                                                Harness.Unc(nas), Harness.Unc(dst), Date.Now.ToShortDateString, Date.Now.ToString("H:mm"))
             Using h As New Harness(setup:=setup)
                 h.Form.tnrHotSync.Stop()
                 h.CallPrivate("tnrHotSync_Tick", h.Form.tnrHotSync, EventArgs.Empty)

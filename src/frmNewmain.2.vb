@@ -76,13 +76,12 @@ Partial Public Class frmNewmain
                 data = udpRDC.Receive(endpoint)
                 Console.WriteLine(endpoint.Address.ToString)
                 Console.WriteLine(endpoint.Port.ToString)
-                ' A message is used only if it starts with RDC and contains an ampersand. A
-                ' message with fewer than three &-separated fields throws at msgArray(2), which
-                ' ends the loop through the Catch.
+                ' A message is used only if it starts with RDC and has at least three
+                ' &-separated fields; any other message is skipped and the loop goes on.
                 sMsg = System.Text.Encoding.UTF8.GetString(data)
 
                 If sMsg.StartsWith("RDC") Then
-                    If sMsg.Contains("&") Then
+                    If sMsg.Split("&"c).Length > 2 Then
                         msgArray = sMsg.Split("&"c)
                         Console.WriteLine(sMsg)
                         Console.WriteLine(msgArray(0))
@@ -139,7 +138,8 @@ Partial Public Class frmNewmain
                 data = udp.Receive(endpoint)
 
                 sMsg = ""
-                If data(0) = 1 And data(2) = 1 Then
+                ' A packet too short for the name and workgroup fields is skipped.
+                If data.Length >= 39 AndAlso data(0) = 1 AndAlso data(2) = 1 Then
                     ip = data(4).ToString + "." + data(5).ToString + "." + data(6).ToString + "." + data(7).ToString
                     Dim i As Int32
                     hnlen = 0
@@ -156,8 +156,6 @@ Partial Public Class frmNewmain
                     Next
 
                     hn = System.Text.Encoding.UTF8.GetString(data, 8, hnlen).Trim()
-                    ' A packet shorter than 39 bytes makes this read throw, which ends the
-                    ' listener loop and closes the socket.
                     Dim wg As String = System.Text.Encoding.UTF8.GetString(data, 24, 15).Trim()
                     args = New Object(1) {ip, hn}
                     Me.Invoke(safeAddText, args)
@@ -402,7 +400,8 @@ L0:
                 myPool1.StartThreadPool(3, 256)
             End If
 
-            While startip <> endip
+            ' The end address is pinged too; a start above the end pings nothing.
+            While IpNumber(startip) <= IpNumber(endip)
 
                 Pcnt = Pcnt + 1
                 Dim ip(0) As Object
@@ -458,7 +457,7 @@ L0:
                             aItem.SubItems.Add(arrItem1(1))
                             aItem.SubItems.Add(arrItem1(2))
 
-                            lstdevice.Items.Add(aItem)
+                            Me.Invoke(New MethodInvoker(Sub() lstdevice.Items.Add(aItem)))
                         Else
                             MacA = mc.GetMacAddress(ItemHost)
                             arrItem1 = New String(2) {ItemHostNm, ItemHost, MacA}
@@ -467,7 +466,7 @@ L0:
 
                             Item2.SubItems.Add(arrItem1(1))
                             Item2.SubItems.Add(arrItem1(2))
-                            lstdevice.Items.Add(Item2)
+                            Me.Invoke(New MethodInvoker(Sub() lstdevice.Items.Add(Item2)))
                         End If
 
 
@@ -509,13 +508,22 @@ L0:
     Private Function checkIPrange(ByVal ip As String, ByVal startip As String, ByVal endip As String) As Boolean
         If ip = startip Then Return True
         If ip = endip Then Return True
-        Do Until startip = endip
+        Do Until IpNumber(startip) >= IpNumber(endip)
             startip = newIp(startip)
             If startip = ip Then
                 Return True
             End If
         Loop
         Return False
+    End Function
+
+    ''' <summary>
+    ''' The address as one number, so that two addresses compare in order: 10.77.0.255 is below
+    ''' 10.77.1.0.
+    ''' </summary>
+    Private Function IpNumber(ByVal ip As String) As Long
+        Dim parts() As String = ip.Split("."c)
+        Return ((CLng(parts(0)) * 256 + CLng(parts(1))) * 256 + CLng(parts(2))) * 256 + CLng(parts(3))
     End Function
 
     Public Function newIp(ByVal currip As String) As String

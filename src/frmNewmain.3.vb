@@ -40,9 +40,8 @@ Partial Public Class frmNewmain
         ' out.
         Me.Invoke(New ShowProgress(AddressOf ShowBar))
         Try
-            ' Clearing lstdevice from this worker thread relies on CheckForIllegalCrossThreadCalls
-            ' being turned off in frmMain_Load.
-            lstdevice.Items.Clear()
+            ' lstdevice belongs to the UI thread, so this worker clears it there through Invoke.
+            Me.Invoke(New MethodInvoker(AddressOf lstdevice.Items.Clear))
             ' Emptying tbl_SearchedDevice first means devices saved by an earlier search do not
             ' survive a new one.
             DeleteSavedDevice()
@@ -213,12 +212,13 @@ Partial Public Class frmNewmain
     ''' Decides between hiding to the tray and really exiting, in a fixed order: auto-shutdown
     ''' setting first, then pending schedules, then the shutdown flag. Example: with autoshut_type
     ''' "HOURS", clicking the close box cancels the close and hides the form with balloon s0054;
-    ''' only a Windows shutdown gets past that first check.
+    ''' only a Windows shutdown or the Exit command gets past that first check.
     ''' </summary>
     Private Sub frmNewmain_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' If GetAutoShutSetting failed, autoshut_type is Nothing, which VB compares as an empty
-        ' string; it is therefore not "DISABLE", and a user close hides to the tray.
-        If Not autoshut_type = "DISABLE" Then
+        ' string; it is therefore not "DISABLE", and a user close hides to the tray. Exit, which
+        ' sets shutdown, goes on to the checks below.
+        If Not autoshut_type = "DISABLE" And Not shutdown Then
             If Not e.CloseReason = CloseReason.WindowsShutDown Then
                 NotifyIcon1.BalloonTipText = resources1.GetString("s0054")
                 Me.Visible = False
@@ -343,11 +343,11 @@ Partial Public Class frmNewmain
                 If ip.ToLower.Contains("ipaddr") Then
 
                     Try
-                        ' For text containing "ipaddr=abc&rest": keep from ipaddr onward, then
-                        ' everything after the first "=", then everything before "&", giving
-                        ' "abc". A value with no "&" after it makes Substring throw, and the IP
-                        ' becomes an empty string.
-                        ip = ip.Substring(ip.LastIndexOf("ipaddr"), ip.Length - ip.IndexOf("ipaddr"))
+                        ' For text containing "ipaddr=abc&rest": keep from the last ipaddr, in any
+                        ' letter case, onward, then everything after the first "=", then everything
+                        ' before "&", giving "abc". A value with no "&" after it makes Substring
+                        ' throw, and the IP becomes an empty string.
+                        ip = ip.Substring(ip.ToLower.LastIndexOf("ipaddr"), ip.Length - ip.ToLower.LastIndexOf("ipaddr"))
                         ip = ip.Substring(ip.IndexOf("=") + 1, ip.Length - ip.IndexOf("=") - 1)
                         ip = ip.Substring(0, ip.IndexOf("&"))
                     Catch ex As Exception
@@ -358,7 +358,7 @@ Partial Public Class frmNewmain
                     Try
                         ' Same three cuts for hostname; a host value not followed by "&" also ends
                         ' up empty.
-                        host = host.Substring(host.LastIndexOf("hostname"), host.Length - host.IndexOf("hostname"))
+                        host = host.Substring(host.ToLower.LastIndexOf("hostname"), host.Length - host.ToLower.LastIndexOf("hostname"))
                         host = host.Substring(host.IndexOf("=") + 1, host.Length - host.IndexOf("=") - 1)
                         host = host.Substring(0, host.IndexOf("&"))
                     Catch ex As Exception

@@ -185,10 +185,10 @@ Partial Public Class frmNewmain
     ''' <param name="e"></param>
     ''' <remarks></remarks>
     Private Sub tmrAdvancebackup_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrAdvancebackup.Tick
-        ' The interval is set to one minute on every tick. The designer's interval only delays the
-        ' first tick. Run times are matched to the minute, so a longer interval could pass a whole
-        ' scheduled minute without a check.
-        tmrAdvancebackup.Interval = 60000
+        ' The interval runs to the start of the next minute on every tick. Run times are matched
+        ' to the minute, so a tick that came late by a few milliseconds each minute would in time
+        ' pass a whole scheduled minute without a check.
+        tmrAdvancebackup.Interval = 60000 - CInt(DateTime.Now.TimeOfDay.TotalMilliseconds) Mod 60000
         If dsTask.Tables.Count > 0 Then
             'update all tasks
             If dsTask.Tables(0).Rows.Count > 0 Then

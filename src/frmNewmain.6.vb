@@ -79,7 +79,8 @@ Partial Public Class frmNewmain
                 End If
             End Try
         ElseIf radAutoShut2.Checked = True Then 'AUTO HOURS
-            ' Only the hour box is checked here, so an empty minute box still reaches the insert.
+            ' Only the hour box is checked here; an empty minute box is saved as it is and counts
+            ' as no minutes in the countdown.
             If cmbAutoShutHour.Text = "" Then
                 MessageBox.Show(resources1.GetString("s0053"), resources1.GetString("s0050"))
                 Exit Sub
@@ -103,22 +104,22 @@ Partial Public Class frmNewmain
                 End If
             End Try
             Try
-                ' The fields change before the insert runs, so the new countdown is active in
-                ' memory even if the insert then fails.
-                autoshut_hour = cmbAutoShutHour.Text
-                autoshut_min = cmbAutoMin.Text
-                autoshut_type = "HOURS"
                 Dim cm As SQLiteCommand = New SQLiteCommand
                 cm.Connection = cn
                 cm.CommandType = CommandType.Text
                 cm.CommandText = "Insert into tbl_AutoShut values(@type,@hour,@min)"
-                cm.Parameters.AddWithValue("@type", autoshut_type)
+                cm.Parameters.AddWithValue("@type", "HOURS")
                 cm.Parameters.AddWithValue("@hour", cmbAutoShutHour.Text)
                 cm.Parameters.AddWithValue("@min", cmbAutoMin.Text)
                 If cn.State = ConnectionState.Closed Then
                     cn.Open()
                 End If
                 cm.ExecuteNonQuery()
+                ' The fields change only after the insert, so a failed save leaves the countdown as
+                ' it was.
+                autoshut_hour = cmbAutoShutHour.Text
+                autoshut_min = cmbAutoMin.Text
+                autoshut_type = "HOURS"
                 ' Resetting the tick count starts the countdown again from this confirm, not from
                 ' when the timer was first enabled.
                 timestart = 0
@@ -141,9 +142,10 @@ Partial Public Class frmNewmain
         timestart = timestart + 1
 
         If autoshut_type = "HOURS" Then
-            ' Late binding turns the text fields into numbers: an hour of "2" and a minute of "30"
-            ' give 2*60+30 = 150, so shutdown fires on the 150th tick.
-            If timestart >= (autoshut_hour * 60 + autoshut_min) Then
+            ' Late binding turns the hour into a number and Val the minute, which counts as 0 when
+            ' empty: an hour of "2" and a minute of "30" give 2*60+30 = 150, so shutdown fires on
+            ' the 150th tick.
+            If timestart >= (autoshut_hour * 60 + Val(autoshut_min)) Then
                 shutdownSystem()
             End If
         End If

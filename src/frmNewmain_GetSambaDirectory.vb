@@ -160,26 +160,31 @@ Partial Public Class frmNewmain
             Dim extension As String
             Try
 
-                Cursor = Cursors.WaitCursor
-                If btnNew.Enabled = False Then
+                ' The controls belong to the UI thread, so this worker changes them there through
+                ' Invoke.
+                Me.Invoke(New MethodInvoker(
+                    Sub()
+                        Cursor = Cursors.WaitCursor
+                        If btnNew.Enabled = False Then
 
-                    btnNew.Enabled = True
-                End If
+                            btnNew.Enabled = True
+                        End If
 
-                If btnUpOne.Enabled = False Then
+                        If btnUpOne.Enabled = False Then
 
-                    btnUpOne.Enabled = True
-                End If
+                            btnUpOne.Enabled = True
+                        End If
 
-                ' Both navigation buttons stay disabled for the whole listing and are turned back
-                ' on in the Finally block, even when listing fails.
-                btnNew.Enabled = False
-                btnUpOne.Enabled = False
+                        ' Both navigation buttons stay disabled for the whole listing and are turned
+                        ' back on in the Finally block, even when listing fails.
+                        btnNew.Enabled = False
+                        btnUpOne.Enabled = False
 
-                dgvResult.Items.Clear()
+                        dgvResult.Items.Clear()
+                    End Sub))
                 dir = New DirectoryInfo(pathname)
                 ' Records the listed path on the list view.
-                dgvResult.Tag = dir.FullName
+                Me.Invoke(New MethodInvoker(Sub() dgvResult.Tag = dir.FullName))
                 ff = False
                 dirs = dir.GetDirectories
                 For Each dirN In dirs
@@ -218,10 +223,13 @@ Partial Public Class frmNewmain
 
 
         Finally
-            Cursor = Cursors.Default
-            btnNew.Enabled = True
+            Me.Invoke(New MethodInvoker(
+                Sub()
+                    Cursor = Cursors.Default
+                    btnNew.Enabled = True
 
-            btnUpOne.Enabled = True
+                    btnUpOne.Enabled = True
+                End Sub))
         End Try
 
     End Sub
@@ -505,9 +513,9 @@ ByVal DestinationPath As String)
     ''' string and its run time equals the current time as "H:mm".
     ''' </summary>
     Private Sub tnrHotSync_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tnrHotSync.Tick
-        ' The interval is reset to one minute on every tick, whatever value the timer started
-        ' with.
-        tnrHotSync.Interval = 60000
+        ' The interval runs to the start of the next minute on every tick, so a tick that comes
+        ' late never skips a minute.
+        tnrHotSync.Interval = 60000 - CInt(DateTime.Now.TimeOfDay.TotalMilliseconds) Mod 60000
         If dshotsync.Tables.Count > 0 Then
             If dshotsync.Tables(0).Rows.Count > 0 Then
 

@@ -95,6 +95,9 @@ Public Class BrowseTests
         Try
             Using h As New Harness(setup:=Device)
                 Dim page As myNasControl = Connect(h)
+                ' The listing runs on a worker, but the buttons it turns off and on belong to the UI thread.
+                Dim ui As Threading.Thread = Threading.Thread.CurrentThread, offThread As Boolean
+                AddHandler h.Form.btnNew.EnabledChanged, Sub() offThread = offThread Or Threading.Thread.CurrentThread IsNot ui
                 page.lstShares.Items.Cast(Of ListViewItem).First(Function(i) i.Text = "public").Selected = True
                 Assert.True(Harness.WaitFor(Function() Not h.Form.BackgroundWorker1.IsBusy AndAlso Rows(h).Contains(Path.GetFileName(folder))))
                 Dim types As String() = h.Form.dgvResult.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(3).Text).ToArray
@@ -118,6 +121,7 @@ Public Class BrowseTests
                 Assert.Equal("", h.Form.dgvResult.Tag)
                 Assert.NotEmpty(Rows(h))
                 Assert.All(h.Form.dgvResult.Items.Cast(Of ListViewItem), Sub(i) Assert.Equal("Folder", i.SubItems(3).Text))
+                Assert.False(offThread)
             End Using
         Finally
             Directory.Delete(folder, True)

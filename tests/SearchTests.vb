@@ -46,11 +46,26 @@ Public Class SearchTests
             Assert.Equal({h.Form.resources1.GetString("s0001"), h.Form.resources1.GetString("s0002")}, h.Messages)
             Assert.Null(h.Field("trSearch"))
             txtEnd.Text = "10.77.0.3"
+            ' Each Add sorts the list on the thread that adds, so the sorter sees a worker's Add.
+            Dim ui As Threading.Thread = Threading.Thread.CurrentThread, offThread As Boolean
+            h.Form.lstdevice.ListViewItemSorter = Comparer(Of Object).Create(Function(a, b)
+                                                                              offThread = offThread Or Threading.Thread.CurrentThread IsNot ui
+                                                                              Return 0
+                                                                          End Function)
             h.Field("BtnStart").PerformClick()
             Assert.True(Harness.WaitFor(Function() Not h.Field("trSearch").IsAlive, 15))
             Assert.Contains("SYBERNAS|10.77.0.2|" & NasMac, Rows(h))
             ' Only the ping sweep lists this machine: it answers no probe and has no vendor MAC.
             Assert.Contains(Rows(h), Function(r) r.Split("|"c)(1) = "10.77.0.1")
+            Assert.False(offThread)
+            ' The end address is pinged too.
+            Assert.Equal(3, h.Field("Pcnt"))
+            ' A start above the end pings nothing and ends, while the NAS's replies are checked against the range.
+            txtStart.Text = "10.77.0.3"
+            txtEnd.Text = "10.77.0.1"
+            h.Field("BtnStart").PerformClick()
+            Assert.True(Harness.WaitFor(Function() Not h.Field("trSearch").IsAlive, 15))
+            Assert.Equal(0, h.Field("Pcnt"))
         End Using
     End Sub
 

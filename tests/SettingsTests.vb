@@ -26,9 +26,23 @@ Public Class SettingsTests
             h.Form.btnAutoShutConfirm.PerformClick()
             Assert.Equal({"HOURS|2|30"}, Rows("select * from tbl_AutoShut"))
             Assert.Equal({h.Text("s0052")}, h.Messages)
+            ' An empty minute box counts as no minutes.
+            h.Form.cmbAutoMin.SelectedIndex = -1
+            h.Form.btnAutoShutConfirm.PerformClick()
+            Assert.Equal({"HOURS|2|"}, Rows("select * from tbl_AutoShut"))
+            h.CallPrivate("tmrAutoshut_Tick", h.Form.tmrAutoshut, EventArgs.Empty)
             h.Form.radAutoShut3.Checked = True
             h.Form.btnAutoShutConfirm.PerformClick()
             Assert.Equal({"DISABLE|0|0"}, Rows("select * from tbl_AutoShut"))
+            ' A save that fails leaves the countdown as it was: off.
+            Harness.Sql("create trigger full before insert on tbl_AutoShut begin select raise(abort, 'disk full'); end")
+            h.Form.radAutoShut2.Checked = True
+            h.Form.cmbAutoShutHour.SelectedIndex = 0
+            h.Form.cmbAutoMin.SelectedIndex = 0
+            h.Messages.Clear()
+            h.Form.btnAutoShutConfirm.PerformClick()
+            h.CallPrivate("tmrAutoshut_Tick", h.Form.tmrAutoshut, EventArgs.Empty)
+            Assert.Equal({h.Text("s0051")}, h.Messages)
         End Using
     End Sub
 
@@ -77,10 +91,11 @@ Public Class SettingsTests
         End Using
     End Sub
 
-    ''' <summary>Auto shutdown goes first, even for Exit; with nothing pending the window closes.
-    ''' (Pending schedules: CloseHidesToTrayAndExitEnds.)</summary>
+    ''' <summary>Auto shutdown goes first for the close box, Exit gets past it; with nothing pending
+    ''' the window closes. (Pending schedules: CloseHidesToTrayAndExitEnds.)</summary>
     <Theory>
-    <InlineData("HOURS", True, True, "s0054")>
+    <InlineData("HOURS", True, False, "s0054")>
+    <InlineData("HOURS", False, True, Nothing)>
     <InlineData("DISABLE", False, True, Nothing)>
     <InlineData("DISABLE", False, False, Nothing)>
     Public Sub FormClosingDecidesInOrder(ByVal shutType As String, ByVal withSchedule As Boolean, ByVal exiting As Boolean, ByVal balloon As String)
@@ -94,8 +109,7 @@ Public Class SettingsTests
                     Assert.Equal(h.Text(balloon), h.Form.NotifyIcon1.BalloonTipText)
                 End If
                 Assert.Empty(h.Messages)
-                ' Only the auto-shutdown branch leaves an Exit request standing.
-                Assert.Equal(balloon = "s0054", shutdown)
+                Assert.False(shutdown)
             Finally
                 shutdown = False
             End Try

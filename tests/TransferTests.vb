@@ -124,6 +124,8 @@ Public Class TransferTests
                 Dim saved As DataRow = Harness.Sql("select rundate, runtime, FrequncyType from tbl_Backup").Rows(0)
                 Assert.Equal({Date.Now.ToShortDateString, Date.Now.ToString("H:mm"), "Daily"}, saved.ItemArray)
                 h.CallPrivate("tmrAdvancebackup_Tick", h.Form.tmrAdvancebackup, EventArgs.Empty)
+                ' The next tick comes at the start of the next minute, so a late tick never skips one.
+                Assert.Equal(0, Date.Now.AddMilliseconds(h.Form.tmrAdvancebackup.Interval).Second)
                 Dim grid As DataGridView = h.Form.dtgbackupProcess
                 Assert.Equal(1, grid.Rows.Count)
                 Assert.True(Harness.WaitFor(Function() grid.Rows.Count = 0 AndAlso h.Messages.Count > 0))
@@ -148,6 +150,7 @@ Public Class TransferTests
             Using h As New Harness(setup:=setup)
                 h.Form.tnrHotSync.Stop()
                 h.CallPrivate("tnrHotSync_Tick", h.Form.tnrHotSync, EventArgs.Empty)
+                Assert.Equal(0, Date.Now.AddMilliseconds(h.Form.tnrHotSync.Interval).Second)
                 Dim grid As DataGridView = h.Form.dtgbackupProcess
                 Assert.Equal("Hot Sync", grid.Rows(0).Cells(6).Value)
                 Assert.True(Harness.WaitFor(Function() grid.Rows.Count = 0 AndAlso h.Messages.Count > 0))

@@ -1,5 +1,5 @@
 ' Stands in for a NAS device on the LAN: answers the three discovery probes of SearchComputers
-' (frmNewmain.3.vb) the way listenrdc1, listenrdc and listenStorlink parse the replies.
+' (frmNewmain.LoadAndClose.vb) the way listenrdc1, listenrdc and listenStorlink parse the replies.
 ' Usage: nas IP NAME WORKGROUP SHAREFOLDER [rdc|rdc1|storlink|all]
 ' SHAREFOLDER holds one sub-folder per share and optionally a file users (name:password per line).
 Imports System.Net

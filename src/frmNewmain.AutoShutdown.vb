@@ -20,7 +20,7 @@ Partial Public Class frmNewmain
     Public Delegate Sub SetCallbackAddRow(ByVal objects As String())
     Public Delegate Function StartSearch(ByVal hostname As String) As Integer
     Public Delegate Function ThreadAddDelegate(ByVal nInput1 As Integer, ByVal nInput2 As Integer) As Integer
-    Private Delegate Sub delAddText(ByVal ip As String, ByVal host As String)
+    Private Delegate Sub delAddDevice(ByVal ip As String, ByVal host As String)
 
     ''' <summary>
     ''' Each branch first deletes every row and then inserts one, so a successful confirm leaves

@@ -22,7 +22,7 @@ Partial Public Class frmNewmain
     Public resources1 As New System.ComponentModel.ComponentResourceManager(GetType(frmNewmain))
     Private CancelSearch As Boolean = False
     Private mc As New ListNetworkComputers.NetworkBrowser
-    Private safeAddText As delAddText = New delAddText(AddressOf UpdateDatagridView)
+    Private safeAddDevice As delAddDevice = New delAddDevice(AddressOf AddDevice)
     Private myPool1 As New XYThreadPool
 
     Public Sub New()
@@ -51,7 +51,7 @@ Partial Public Class frmNewmain
 
     ''' <summary>
     ''' Receive loop for text announcements of the form RDC&amp;address&amp;name, handing each
-    ''' address and name to UpdateDatagridView on the UI thread. The loop has no normal exit: it
+    ''' address and name to AddDevice on the UI thread. The loop has no normal exit: it
     ''' runs until an exception ends it, and then it closes udpRDC.
     ''' </summary>
     Private Sub listenrdc1()
@@ -92,11 +92,11 @@ Partial Public Class frmNewmain
                         If hn.StartsWith("""") Then
                             hn = hn.Replace("""", "")
                         End If
-                        ' The element order must match UpdateDatagridView(ip, host). Invoke blocks
+                        ' The element order must match AddDevice(ip, host). Invoke blocks
                         ' this thread until the UI thread has processed the device.
                         args = New Object(1) {ip.Trim, hn.Trim}
 
-                        Me.Invoke(safeAddText, args)
+                        Me.Invoke(safeAddDevice, args)
 
                     End If
 
@@ -114,7 +114,7 @@ Partial Public Class frmNewmain
 
     ''' <summary>
     ''' Binary announcement listener bound to local port 14675. It decodes an IPv4 address and a
-    ''' host name from each packet and passes them to UpdateDatagridView on the UI thread. Like
+    ''' host name from each packet and passes them to AddDevice on the UI thread. Like
     ''' listenrdc1, it ends only through an exception, which closes the socket.
     ''' </summary>
     Private Sub listenrdc()
@@ -158,7 +158,7 @@ Partial Public Class frmNewmain
                     hn = System.Text.Encoding.UTF8.GetString(data, 8, hnlen).Trim()
                     Dim wg As String = System.Text.Encoding.UTF8.GetString(data, 24, 15).Trim()
                     args = New Object(1) {ip, hn}
-                    Me.Invoke(safeAddText, args)
+                    Me.Invoke(safeAddDevice, args)
 
                 End If
 
@@ -443,10 +443,10 @@ L0:
                     ItemHostNm = AddressIP.HostName
                     ' Addresses already listed by the SearchComputers pass are matched on column 1
                     ' and skipped.
-                    If Not CheckExits(ItemHost) Then
+                    If Not CheckExists(ItemHost) Then
                         ' When resolution returns only the address itself, the row is labelled
                         ' Unknown Device and the address goes in the second column, in the same
-                        ' layout as the rows from UpdateDatagridView.
+                        ' layout as the rows from AddDevice.
                         If ItemHostNm = ItemHost Then
 
                             MacA = mc.GetMacAddress(ItemHost)
@@ -495,7 +495,7 @@ L0:
     ''' <summary>
     ''' Matches on column 1 only, which holds the address in every row this class adds.
     ''' </summary>
-    Private Function CheckExits(ByVal Ip As String) As Boolean
+    Private Function CheckExists(ByVal Ip As String) As Boolean
         For i As Integer = 0 To lstdevice.Items.Count - 1
             If lstdevice.Items(i).SubItems(1).Text = Ip Then
                 Return True
@@ -618,11 +618,11 @@ L0:
 #End Region
 
     ''' <summary>
-    ''' Runs on the UI thread through safeAddText. It adds a row only when the device's hardware
+    ''' Runs on the UI thread through safeAddDevice. It adds a row only when the device's hardware
     ''' address matches one of the accepted values. Rows that match an existing row in all three
     ''' columns are skipped. Each new row is also passed to SearchAndSave.
     ''' </summary>
-    Private Sub UpdateDatagridView(ByVal ip As String, ByVal host As String)
+    Private Sub AddDevice(ByVal ip As String, ByVal host As String)
         Try
             If manual Then
                 ' While a manual search is running, announcements from outside the typed range are

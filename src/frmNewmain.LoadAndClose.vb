@@ -31,7 +31,7 @@ Partial Public Class frmNewmain
 
     ''' <summary>
     ''' Clears the device list and the saved table, then sends three broadcast probes. Replies are
-    ''' not read here: they arrive on the listener threads started in frmMain_Load. A failed send
+    ''' not read here: they arrive on the listener threads started in frmNewmain_Load. A failed send
     ''' skips the remaining probes without notice. The progress bar is hidden in its own Try, so
     ''' that step runs even when a probe fails.
     ''' </summary>
@@ -47,7 +47,7 @@ Partial Public Class frmNewmain
             DeleteSavedDevice()
 
             ' First probe: a 72-byte packet (New Byte(71) gives indices 0 to 71) with byte 0 set
-            ' to 1, broadcast to port 13210 through udpRDC, which frmMain_Load bound to that same
+            ' to 1, broadcast to port 13210 through udpRDC, which frmNewmain_Load bound to that same
             ' local port.
             Dim broadcst As New IPEndPoint(IPAddress.Parse("255.255.255.255"), 13210)
             Dim buffer As Byte() = New Byte(71) {}
@@ -317,7 +317,7 @@ Partial Public Class frmNewmain
 
     ''' <summary>
     ''' Background loop on local port 1211 that receives text replies and pulls out the ipaddr and
-    ''' hostname values. Each datagram yields one pair, passed to safeAddText through Invoke, which
+    ''' hostname values. Each datagram yields one pair, passed to safeAddDevice through Invoke, which
     ''' blocks until the UI handler returns. Any socket error, including udp1 being closed on exit,
     ''' ends the loop and closes the client.
     ''' </summary>
@@ -371,7 +371,7 @@ Partial Public Class frmNewmain
                 bo(0) = ip
                 bo(1) = host
                 Dim box = bo
-                Me.Invoke(Me.safeAddText, box)
+                Me.Invoke(Me.safeAddDevice, box)
             End While
 
 
@@ -391,7 +391,7 @@ Partial Public Class frmNewmain
     ''' and devices, and fills the IP range from this machine's address. It then starts three
     ''' background listeners and aligns both timers to the next whole minute.
     ''' </summary>
-    Private Sub frmMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmNewmain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Fixed local port 13210: the bind throws if another socket already holds it, and the rest
         ' of Load does not run.
         udpRDC = New UdpClient(13210)
@@ -637,7 +637,7 @@ Partial Public Class frmNewmain
     ''' Toggles the search: a Running thread is suspended and the bar hidden, and a Suspended thread
     ''' is resumed and the bar shown again. Other states do nothing.
     ''' </summary>
-    Private Sub btnPauase_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnPause_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If trSearch.ThreadState = ThreadState.Running Then
             trSearch.Suspend()
             Try

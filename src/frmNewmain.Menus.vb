@@ -275,9 +275,9 @@ Partial Public Class frmNewmain
             Next
 
             PageCount -= i
-            ' The selection was checked above, and disconenctallshare reads the host name and IP
+            ' The selection was checked above, and DisconnectAllShares reads the host name and IP
             ' from it.
-            disconenctallshare()
+            DisconnectAllShares()
             Dim frm As New frmMessage((resources1.GetString("s0050")), (resources1.GetString("s0061")))
             frm.ShowDialog()
 
@@ -378,7 +378,7 @@ Partial Public Class frmNewmain
     ''' Removes connections with three runs of net.exe: one to the host name, one to the IP and
     ''' finally all connections. It needs a selected device in lstdevice.
     ''' </summary>
-    Private Sub disconenctallshare()
+    Private Sub DisconnectAllShares()
         Dim p As New Process
         Dim HostName As String = lstdevice.SelectedItems(0).SubItems(0).Text.Trim
         Dim IP As String = lstdevice.SelectedItems(0).SubItems(1).Text.Trim
@@ -579,7 +579,7 @@ Partial Public Class frmNewmain
     End Sub
 
 
-    Private Sub expLV_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dgvResult.SelectedIndexChanged
+    Private Sub dgvResult_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dgvResult.SelectedIndexChanged
 
 
     End Sub

@@ -19,7 +19,7 @@ Partial Public Class frmNewmain
     ''' <param name="str1"></param>
     ''' <param name="s"></param>
     ''' <remarks></remarks>
-    Private Sub UpadteHotsyncUpdate(ByVal str1 As hotSync, ByVal s As SyncStatus)
+    Private Sub UpdateHotSyncStatus(ByVal str1 As hotSync, ByVal s As SyncStatus)
         ' Any exception in this handler is swallowed. If a grid or database step fails, the rest
         ' of that status update is lost with no notice.
         Try
@@ -105,7 +105,7 @@ Partial Public Class frmNewmain
             Else
                 ' Invoke is synchronous. The calling worker thread waits until the UI thread has
                 ' finished this method.
-                Dim d As New UpdateStatus(AddressOf Me.UpadteHotsyncUpdate)
+                Dim d As New UpdateStatus(AddressOf Me.UpdateHotSyncStatus)
                 Me.Invoke(d, New Object() {str1, s})
             End If
         Catch ex As Exception
@@ -501,7 +501,7 @@ Partial Public Class frmNewmain
                 End If
             End If
         Else
-            ' Same marshalling as in UpadteHotsyncUpdate. The worker thread waits while the UI
+            ' Same marshalling as in UpdateHotSyncStatus. The worker thread waits while the UI
             ' thread handles the report.
             Dim d As New UpdateProgressDelegate(AddressOf Me.UpdateProgress)
             Me.Invoke(d, New Object() {Item, status, msg})

@@ -105,7 +105,7 @@ Partial Public Class frmNewmain
     ''' Renames Oldname, set when the edit began, to the new label inside the listed folder. An
     ''' empty or unchanged label, or a failed rename, cancels the edit.
     ''' </summary>
-    Private Sub expLV_AfterLabelEdit(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LabelEditEventArgs) Handles dgvResult.AfterLabelEdit
+    Private Sub dgvResult_AfterLabelEdit(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LabelEditEventArgs) Handles dgvResult.AfterLabelEdit
         Try
             If e.Label = "" Or e.Label = Oldname Then
                 e.CancelEdit = True
@@ -415,7 +415,7 @@ ByVal DestinationPath As String)
     End Sub
 
 
-    Private Sub expLV_DragEnter(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles dgvResult.DragEnter
+    Private Sub dgvResult_DragEnter(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles dgvResult.DragEnter
         ' A drag is accepted, as a move, only when it carries a string array.
         If e.Data.GetDataPresent(GetType(String())) Then
             e.Effect = DragDropEffects.Move
@@ -425,15 +425,15 @@ ByVal DestinationPath As String)
 
     End Sub
 
-    Private Sub expLV_DragLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dgvResult.DragLeave
+    Private Sub dgvResult_DragLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dgvResult.DragLeave
         Cursor = Cursors.Arrow
     End Sub
 
-    Private Sub expLV_DragOver(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles dgvResult.DragOver
+    Private Sub dgvResult_DragOver(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles dgvResult.DragOver
         Cursor = Cursors.Hand
     End Sub
 
-    Private Sub expLV_GiveFeedback(ByVal sender As System.Object, ByVal e As System.Windows.Forms.GiveFeedbackEventArgs) Handles dgvResult.GiveFeedback
+    Private Sub dgvResult_GiveFeedback(ByVal sender As System.Object, ByVal e As System.Windows.Forms.GiveFeedbackEventArgs) Handles dgvResult.GiveFeedback
         ' Custom cursor feedback: the default drag cursors are turned off and the hand cursor is
         ' shown instead.
         e.UseDefaultCursors = False
@@ -443,7 +443,7 @@ ByVal DestinationPath As String)
     ''' <summary>
     ''' Drags the full paths of the selected rows as a String(); a device page takes the drop.
     ''' </summary>
-    Private Sub expLV_ItemDrag(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ItemDragEventArgs) Handles dgvResult.ItemDrag
+    Private Sub dgvResult_ItemDrag(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ItemDragEventArgs) Handles dgvResult.ItemDrag
         Dim paths(dgvResult.SelectedItems.Count - 1) As String
         For i As Integer = 0 To dgvResult.SelectedItems.Count - 1
             paths(i) = dgvResult.SelectedItems(i).SubItems(1).Text
@@ -556,7 +556,7 @@ ByVal DestinationPath As String)
     End Sub
     ''' <summary>
     ''' Maps a schedule row onto a hotSync item by column position; column 12 is not read, the user
-    ''' names and passwords come from columns 14 to 17, and up is wired to UpadteHotsyncUpdate.
+    ''' names and passwords come from columns 14 to 17, and up is wired to UpdateHotSyncStatus.
     ''' </summary>
     Private Function CreatehotSyncItem(ByVal dr As DataRow) As hotSync
 
@@ -578,7 +578,7 @@ ByVal DestinationPath As String)
         cre._SPassword = dr(15).ToString
         cre._Duser = dr(16).ToString
         cre._DPassword = dr(17).ToString
-        cre.up = AddressOf UpadteHotsyncUpdate
+        cre.up = AddressOf UpdateHotSyncStatus
         Return cre
 
     End Function

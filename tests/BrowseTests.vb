@@ -161,7 +161,7 @@ Public Class BrowseTests
                 Row(h, "old.txt").Selected = True
                 Row(h, "old.txt").Focused = True
                 h.Form.RenameToolStripMenuItem.PerformClick()
-                h.CallPrivate("expLV_AfterLabelEdit", h.Form.dgvResult, New LabelEditEventArgs(0, "new.txt"))
+                h.CallPrivate("dgvResult_AfterLabelEdit", h.Form.dgvResult, New LabelEditEventArgs(0, "new.txt"))
                 Assert.Equal({"new.txt"}, Directory.GetFiles(folder).Select(Function(f) Path.GetFileName(f)))
                 Assert.True(Shows(h, "new.txt"))
 
@@ -169,7 +169,7 @@ Public Class BrowseTests
                 Row(h, "new.txt").Focused = True
                 h.Form.RenameToolStripMenuItem.PerformClick()
                 Dim empty As New LabelEditEventArgs(0, "")
-                h.CallPrivate("expLV_AfterLabelEdit", h.Form.dgvResult, empty)
+                h.CallPrivate("dgvResult_AfterLabelEdit", h.Form.dgvResult, empty)
                 Assert.True(empty.CancelEdit)
                 Assert.Empty(h.Messages)
                 Assert.Equal({"new.txt"}, Directory.GetFiles(folder).Select(Function(f) Path.GetFileName(f)))

@@ -21,7 +21,7 @@ Partial Public Class frmNewmain
     Public dsTask As New DataSet
     Public resources1 As New System.ComponentModel.ComponentResourceManager(GetType(frmNewmain))
     Private CancelSearch As Boolean = False
-    Private mc As New ListNetworkComputers.NetworkBrowser
+    Private networkBrowser As New ListNetworkComputers.NetworkBrowser
     Private safeAddDevice As delAddDevice = New delAddDevice(AddressOf AddDevice)
     Private myPool1 As New XYThreadPool
 
@@ -449,7 +449,7 @@ L0:
                         ' layout as the rows from AddDevice.
                         If ItemHostNm = ItemHost Then
 
-                            MacA = mc.GetMacAddress(ItemHost)
+                            MacA = networkBrowser.GetMacAddress(ItemHost)
                             arrItem1 = New String(2) {"Unknown Device", ItemHostNm, MacA}
 
                             aItem = New ListViewItem(arrItem1(0))
@@ -459,7 +459,7 @@ L0:
 
                             Me.Invoke(New MethodInvoker(Sub() lstdevice.Items.Add(aItem)))
                         Else
-                            MacA = mc.GetMacAddress(ItemHost)
+                            MacA = networkBrowser.GetMacAddress(ItemHost)
                             arrItem1 = New String(2) {ItemHostNm, ItemHost, MacA}
 
                             Item2 = New ListViewItem(arrItem1(0))
@@ -642,7 +642,7 @@ L0:
                 Try
                     ' A failed lookup leaves MacA empty. An empty string matches none of the
                     ' accepted values below, so that device is not listed.
-                    MacA = mc.GetMacAddress1(ip)
+                    MacA = networkBrowser.GetMacAddress1(ip)
                 Catch ex As Exception
                     MacA = ""
                 End Try
@@ -684,7 +684,7 @@ L0:
             Else
                 Dim MacA As String
                 Try
-                    MacA = mc.GetMacAddress1(ip)
+                    MacA = networkBrowser.GetMacAddress1(ip)
                 Catch ex As Exception
                     MacA = ""
                 End Try
@@ -694,12 +694,12 @@ L0:
                  Or MacA.ToUpper = "00-00-60-00-00-01" Then
 
                     Dim i As Integer = 0
-                    Dim flo As Boolean
+                    Dim flag As Boolean
                     For i = 0 To lstdevice.Items.Count - 1
                         ' The same three-column duplicate check is used here, with the announced
                         ' host name in place of Unknown Device.
                         If lstdevice.Items(i).SubItems(0).Text = host And lstdevice.Items(i).SubItems(1).Text = ip And lstdevice.Items(i).SubItems(2).Text = MacA Then
-                            flo = True
+                            flag = True
                             Exit For
                         End If
                     Next
@@ -708,7 +708,7 @@ L0:
                     args(1) = ip
                     args(2) = MacA
                     Dim aItem As ListViewItem
-                    If Not flo Then
+                    If Not flag Then
                         aItem = New ListViewItem(args(0))
 
                         aItem.SubItems.Add(args(1))

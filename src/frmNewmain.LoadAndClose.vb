@@ -163,17 +163,17 @@ Partial Public Class frmNewmain
 
             If cn.State = ConnectionState.Closed Then cn.Open()
             Dim hostpresent = SC.ExecuteScalar
-            Dim itemp As Boolean = False
+            Dim found As Boolean = False
             If hostpresent Is Nothing Then
             Else
                 If hostpresent Is DBNull.Value Then
                 ElseIf CType(hostpresent, Long) = 0 Then
                 Else
-                    itemp = True
+                    found = True
 
                 End If
             End If
-            If Not itemp Then
+            If Not found Then
                 ' Reuses the same command and its three parameters. The insert is positional, so
                 ' column 0 receives host, column 1 Ip and column 2 MAc.
                 SC.CommandText = "Insert into tbl_SearchedDevice values(@host,@ip,@mac)"
@@ -242,13 +242,13 @@ Partial Public Class frmNewmain
                     shutdown = False
                 Else
                     NotifyIcon1.Dispose()
-                    ' Closing udp1 makes the blocking Receive in listenStorlink throw, which ends
+                    ' Closing udpStorlink makes the blocking Receive in listenStorlink throw, which ends
                     ' its loop.
                     If Not udp Is Nothing Then
                         udp.Close()
                     End If
-                    If Not udp1 Is Nothing Then
-                        udp1.Close()
+                    If Not udpStorlink Is Nothing Then
+                        udpStorlink.Close()
                     End If
                     Try
                         Application.Exit()
@@ -273,8 +273,8 @@ Partial Public Class frmNewmain
                 If Not udp Is Nothing Then
                     udp.Close()
                 End If
-                If Not udp1 Is Nothing Then
-                    udp1.Close()
+                If Not udpStorlink Is Nothing Then
+                    udpStorlink.Close()
                 End If
                 Try
                     Application.Exit()
@@ -290,8 +290,8 @@ Partial Public Class frmNewmain
                         If Not udp Is Nothing Then
                             udp.Close()
                         End If
-                        If Not udp1 Is Nothing Then
-                            udp1.Close()
+                        If Not udpStorlink Is Nothing Then
+                            udpStorlink.Close()
                         End If
                     Catch ex As Exception
 
@@ -318,19 +318,19 @@ Partial Public Class frmNewmain
     ''' <summary>
     ''' Background loop on local port 1211 that receives text replies and pulls out the ipaddr and
     ''' hostname values. Each datagram yields one pair, passed to safeAddDevice through Invoke, which
-    ''' blocks until the UI handler returns. Any socket error, including udp1 being closed on exit,
+    ''' blocks until the UI handler returns. Any socket error, including udpStorlink being closed on exit,
     ''' ends the loop and closes the client.
     ''' </summary>
     Private Sub listenStorlink()
         Try
-            udp1 = New UdpClient(1211)
-            udp1.EnableBroadcast = True
+            udpStorlink = New UdpClient(1211)
+            udpStorlink.EnableBroadcast = True
             Dim send_ep As New IPEndPoint(IPAddress.Parse("255.255.255.255"), 1212)
             While True
                 ' Receive blocks until a datagram arrives. send_ep is passed by reference and
                 ' overwritten with the sender's endpoint, so its broadcast value never filters
                 ' anything.
-                Dim byte_data As Byte() = udp1.Receive(send_ep)
+                Dim byte_data As Byte() = udpStorlink.Receive(send_ep)
 
                 Dim str_data As String = ""
 
@@ -376,8 +376,8 @@ Partial Public Class frmNewmain
 
 
         Catch ex As Exception
-            If Not udp1 Is Nothing Then
-                udp1.Close()
+            If Not udpStorlink Is Nothing Then
+                udpStorlink.Close()
             End If
         End Try
 
@@ -459,12 +459,12 @@ Partial Public Class frmNewmain
         Dim trudp As New Thread(AddressOf listenrdc)
         trudp.IsBackground = True
         trudp.Start()
-        Dim trudp1 As New Thread(AddressOf listenStorlink)
-        trudp1.IsBackground = True
-        trudp1.Start()
-        Dim trudp2 As New Thread(AddressOf listenrdc1)
-        trudp2.IsBackground = True
-        trudp2.Start()
+        Dim trudpStorlink As New Thread(AddressOf listenStorlink)
+        trudpStorlink.IsBackground = True
+        trudpStorlink.Start()
+        Dim trudpRDC As New Thread(AddressOf listenrdc1)
+        trudpRDC.IsBackground = True
+        trudpRDC.Start()
         FillTask()
         FillHotSyncList()
         tnrHotSync.Enabled = True
@@ -596,9 +596,9 @@ Partial Public Class frmNewmain
                 If DS.Tables(0).Rows.Count > 0 Then
 
                     For i As Integer = 0 To DS.Tables(0).Rows.Count - 1
-                        Dim ip As String = DS.Tables(0).Rows(i).Item(0).ToString
+                        Dim host As String = DS.Tables(0).Rows(i).Item(0).ToString
 
-                        Dim it As String() = New String() {ip, DS.Tables(0).Rows(i).Item(1).ToString, DS.Tables(0).Rows(i).Item(2).ToString}
+                        Dim it As String() = New String() {host, DS.Tables(0).Rows(i).Item(1).ToString, DS.Tables(0).Rows(i).Item(2).ToString}
                         Dim item = New ListViewItem(it(0))
                         item.SubItems.Add(it(1))
                         item.SubItems.Add(it(2))

@@ -59,13 +59,13 @@ Partial Public Class frmNewmain
             ' Repaints the form first, so it is not left half-drawn while the paste confirmations
             ' and job set-up run.
             Me.Refresh()
-            Dim dataOjb As IDataObject = System.Windows.Forms.Clipboard.GetDataObject()
-            If Not dataOjb.GetDataPresent(DataFormats.FileDrop) Then Exit Sub
-            Dim files() As String = dataOjb.GetData(DataFormats.FileDrop)
+            Dim dataObj As IDataObject = System.Windows.Forms.Clipboard.GetDataObject()
+            If Not dataObj.GetDataPresent(DataFormats.FileDrop) Then Exit Sub
+            Dim files() As String = dataObj.GetData(DataFormats.FileDrop)
             ' The drop-effect stream tells a cut from a copy. If the clipboard holds no such
             ' entry, ms is Nothing, ReadByte throws, and the outer Catch ends the paste without
             ' any message.
-            Dim ms As System.IO.MemoryStream = CType(dataOjb.GetData("Preferred DropEffect", True), System.IO.MemoryStream)
+            Dim ms As System.IO.MemoryStream = CType(dataObj.GetData("Preferred DropEffect", True), System.IO.MemoryStream)
             ms.Position = 0
             Dim flag As Integer = ms.ReadByte
             ' Only 2, which the code treats as cut, and 5, treated as copy, are handled. Any other
@@ -130,8 +130,8 @@ Partial Public Class frmNewmain
                         BIt.delegateUpdateStatus = AddressOf UpdateProgress
                         ' Row cells follow the grid layout: source, destination, two zero-progress
                         ' cells, two empty cells and the job kind "Advance Backup".
-                        Dim objlVi() As String = {BIt.SourcePath, BIt.DestinationPath, 0, "", "", 0, "Advance Backup"}
-                        dtgbackupProcess.Rows.Add(objlVi)
+                        Dim row() As String = {BIt.SourcePath, BIt.DestinationPath, 0, "", "", 0, "Advance Backup"}
+                        dtgbackupProcess.Rows.Add(row)
                         transferringItemsADB.Add(BIt)
                         BIt.StartManualbackup()
 
@@ -143,8 +143,8 @@ Partial Public Class frmNewmain
                         BIt.RunStatus = "Manual"
                         BIt.CopyFlag_SameLoc = SameLocCopyFlag
                         BIt.delegateUpdateStatus = AddressOf UpdateProgress
-                        Dim objlVi() As String = {BIt.SourcePath, BIt.DestinationPath, 0, "", "", 0, "Advance Backup"}
-                        dtgbackupProcess.Rows.Add(objlVi)
+                        Dim row() As String = {BIt.SourcePath, BIt.DestinationPath, 0, "", "", 0, "Advance Backup"}
+                        dtgbackupProcess.Rows.Add(row)
                         transferringItemsADB.Add(BIt)
                         BIt.StartManualbackup()
                     End If
@@ -188,8 +188,8 @@ Partial Public Class frmNewmain
                             BIt.RunStatus = "Manual"
                             BIt.CopyFlag_SameLoc = SameLocCopyFlag
                             BIt.delegateUpdateStatus = AddressOf UpdateProgress
-                            Dim objlVi() As String = {BIt.SourcePath, BIt.DestinationPath, 0, "", "", 0, "Advance Backup"}
-                            dtgbackupProcess.Rows.Add(objlVi)
+                            Dim row() As String = {BIt.SourcePath, BIt.DestinationPath, 0, "", "", 0, "Advance Backup"}
+                            dtgbackupProcess.Rows.Add(row)
                             transferringItemsADB.Add(BIt)
                             BIt.StartManualbackup()
                         Else
@@ -200,8 +200,8 @@ Partial Public Class frmNewmain
                             BIt.RunStatus = "Manual"
                             BIt.CopyFlag_SameLoc = SameLocCopyFlag
                             BIt.delegateUpdateStatus = AddressOf UpdateProgress
-                            Dim objlVi() As String = {BIt.SourcePath, BIt.DestinationPath, 0, "", "", 0, "Advance Backup"}
-                            dtgbackupProcess.Rows.Add(objlVi)
+                            Dim row() As String = {BIt.SourcePath, BIt.DestinationPath, 0, "", "", 0, "Advance Backup"}
+                            dtgbackupProcess.Rows.Add(row)
                             transferringItemsADB.Add(BIt)
                             BIt.StartManualbackup()
                         End If
@@ -278,7 +278,7 @@ Partial Public Class frmNewmain
             ' The selection was checked above, and DisconnectAllShares reads the host name and IP
             ' from it.
             DisconnectAllShares()
-            Dim frm As New frmMessage((resources1.GetString("s0050")), (resources1.GetString("s0061")))
+            Dim frm As New frmMessage(resources1.GetString("s0050"), resources1.GetString("s0061"))
             frm.ShowDialog()
 
             If lstdevice.SelectedItems.Count > 0 Then
@@ -327,40 +327,40 @@ Partial Public Class frmNewmain
 
                     End Try
                 Next
-                Dim myIsAdmin As Boolean
-                ' After this call, myIsAdmin is read to decide whether a login is needed. The
-                ' login form is shown only when no rows came back and myIsAdmin is False.
-                Dim result As DataTable = NetView.GetDomainList((lstdevice.SelectedItems(0).SubItems(0).Text), myIsAdmin)
+                Dim DomainExists As Boolean
+                ' After this call, DomainExists is read to decide whether a login is needed. The
+                ' login form is shown only when no rows came back and DomainExists is False.
+                Dim result As DataTable = NetView.GetDomainList(lstdevice.SelectedItems(0).SubItems(0).Text, DomainExists)
                 If result.Rows.Count = 0 Then
-                    If Not myIsAdmin Then
+                    If Not DomainExists Then
 
                         Dim login As New frmLogin
-                        login.share = (lstdevice.SelectedItems(0).SubItems(0).Text)
-                        login.IP = (lstdevice.SelectedItems(0).SubItems(1).Text)
-                        login.hostname = (lstdevice.SelectedItems(0).SubItems(0).Text)
+                        login.share = lstdevice.SelectedItems(0).SubItems(0).Text
+                        login.IP = lstdevice.SelectedItems(0).SubItems(1).Text
+                        login.hostname = lstdevice.SelectedItems(0).SubItems(0).Text
                         login.ShowDialog()
-                        ' After the login form closes, the lookup is repeated. If myIsAdmin is
+                        ' After the login form closes, the lookup is repeated. If DomainExists is
                         ' still False, the connect is abandoned.
-                        result = NetView.GetDomainList((lstdevice.SelectedItems(0).SubItems(0).Text), myIsAdmin)
-                        If Not myIsAdmin Then
+                        result = NetView.GetDomainList(lstdevice.SelectedItems(0).SubItems(0).Text, DomainExists)
+                        If Not DomainExists Then
                             MessageBox.Show(resources1.GetString("s0012"), resources1.GetString("s0050"), MessageBoxButtons.OK)
                             Exit Sub
                         End If
                     End If
                 End If
 
-                Dim message As New myNasControl
-                message.Name = "c1"
+                Dim nas As New myNasControl
+                nas.Name = "c1"
                 ' PageCount tracks the open pages, so the closing loop in this handler knows how
                 ' many to close next time.
                 PageCount += 1
-                message.Dock = DockStyle.Fill
+                nas.Dock = DockStyle.Fill
                 ' The tab shows the trimmed host name, hosts the new control and is also given the
                 ' IP address.
-                Dim tb11 As New TabPages.TabPage(lstdevice.SelectedItems(0).SubItems(0).Text.Trim, message, (lstdevice.SelectedItems(0).SubItems(1).Text))
-                message.HostName = (lstdevice.SelectedItems(0).SubItems(0).Text)
-                message.IP = (lstdevice.SelectedItems(0).SubItems(1).Text)
-                ctlTabPages.Add(tb11)
+                Dim tb1 As New TabPages.TabPage(lstdevice.SelectedItems(0).SubItems(0).Text.Trim, nas, lstdevice.SelectedItems(0).SubItems(1).Text)
+                nas.HostName = lstdevice.SelectedItems(0).SubItems(0).Text
+                nas.IP = lstdevice.SelectedItems(0).SubItems(1).Text
+                ctlTabPages.Add(tb1)
 
                 ' Only the Samba panel stays visible while the new page is open.
                 pnlSearch.Visible = False
@@ -368,7 +368,7 @@ Partial Public Class frmNewmain
                 pnlSamba.Visible = True
                 pnlFTP.Visible = False
 
-                ctlTabPages.CurrentPage = tb11
+                ctlTabPages.CurrentPage = tb1
             End If
 
         End If
@@ -432,15 +432,15 @@ Partial Public Class frmNewmain
 
                 For i As Integer = 0 To transferringItemsADB.Count - 1
                     Try
-                        Dim datfil As BackupItem = transferringItemsADB.Item(i)
-                        If datfil.SourcePath = dtgbackupProcess.SelectedRows.Item(0).Cells(0).Value.ToString And _
-                            datfil.DestinationPath = dtgbackupProcess.SelectedRows.Item(0).Cells(1).Value.ToString Then
+                        Dim item As BackupItem = transferringItemsADB.Item(i)
+                        If item.SourcePath = dtgbackupProcess.SelectedRows.Item(0).Cells(0).Value.ToString And _
+                            item.DestinationPath = dtgbackupProcess.SelectedRows.Item(0).Cells(1).Value.ToString Then
                             Try
-                                datfil.StopBackup()
+                                item.StopBackup()
                                 ' The job is stopped, removed from the list and its row deleted.
                                 ' Exit For is needed because the list has just shrunk, while the
                                 ' loop's upper bound was fixed when the loop began.
-                                transferringItemsADB.Remove(datfil)
+                                transferringItemsADB.Remove(item)
                                 dtgbackupProcess.Rows.RemoveAt(dtgbackupProcess.SelectedRows.Item(0).Index)
                                 Exit For
                             Catch ex As Exception
@@ -459,12 +459,12 @@ Partial Public Class frmNewmain
                 ' their _source and _Destination fields.
                 For i As Integer = 0 To transferringItemsHOT.Count - 1
                     Try
-                        Dim datfil As hotSync = transferringItemsHOT.Item(i)
-                        If datfil._source = dtgbackupProcess.SelectedRows.Item(0).Cells(0).Value.ToString And _
-                            datfil._Destination = dtgbackupProcess.SelectedRows.Item(0).Cells(1).Value.ToString Then
+                        Dim item As hotSync = transferringItemsHOT.Item(i)
+                        If item._source = dtgbackupProcess.SelectedRows.Item(0).Cells(0).Value.ToString And _
+                            item._Destination = dtgbackupProcess.SelectedRows.Item(0).Cells(1).Value.ToString Then
                             Try
-                                datfil.stopbackup()
-                                transferringItemsHOT.Remove(datfil)
+                                item.stopbackup()
+                                transferringItemsHOT.Remove(item)
                                 dtgbackupProcess.Rows.RemoveAt(dtgbackupProcess.SelectedRows.Item(0).Index)
                                 Exit For
                             Catch ex As Exception
@@ -484,7 +484,7 @@ Partial Public Class frmNewmain
     End Sub
 
     Private Sub NewFolderToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NewFolderToolStripMenuItem.Click
-        btnNew_Click((sender), e)
+        btnNew_Click(sender, e)
     End Sub
 
     Private Sub ContextMenuStrip3_Opening(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles ContextMenuStrip3.Opening
@@ -539,7 +539,7 @@ Partial Public Class frmNewmain
     Private Sub lstdevice_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstdevice.DoubleClick
 
         ' Double-clicking a device runs the same code as the Connect menu item.
-        Call ConnectToNASToolStripMenuItem_Click((sender), e)
+        Call ConnectToNASToolStripMenuItem_Click(sender, e)
     End Sub
     Private Sub lstdevice_MouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lstdevice.MouseClick
         If e.Button = Windows.Forms.MouseButtons.Right Then

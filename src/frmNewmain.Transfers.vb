@@ -16,10 +16,10 @@ Partial Public Class frmNewmain
     ''' <summary>
     ''' Update the Status of the hot Sync
     ''' </summary>
-    ''' <param name="str1"></param>
-    ''' <param name="s"></param>
+    ''' <param name="item"></param>
+    ''' <param name="status"></param>
     ''' <remarks></remarks>
-    Private Sub UpdateHotSyncStatus(ByVal str1 As hotSync, ByVal s As SyncStatus)
+    Private Sub UpdateHotSyncStatus(ByVal item As hotSync, ByVal status As SyncStatus)
         ' Any exception in this handler is swallowed. If a grid or database step fails, the rest
         ' of that status update is lost with no notice.
         Try
@@ -28,15 +28,15 @@ Partial Public Class frmNewmain
             If InvokeRequired = False Then
                 ' TRANSFERRING goes to the ID overload of UpdateDatagrid, which leaves hot sync
                 ' rows unchanged for that status. Hot sync rows never show progress.
-                If s = SyncStatus.TRANSFERRING Then
+                If status = SyncStatus.TRANSFERRING Then
                     'Update status in datagridview
-                    UpdateDatagrid(str1._id, "TRANSFERRING", "Hot Sync")
+                    UpdateDatagrid(item._id, "TRANSFERRING", "Hot Sync")
 
-                ElseIf s = SyncStatus.COMPLETE Then
+                ElseIf status = SyncStatus.COMPLETE Then
                     'Transfer Completed
-                    If str1._action = "Manual" Then
+                    If item._action = "Manual" Then
                         'update the tbl_hotsync table 
-                        DeleteFromHotSyncList(str1._id)
+                        DeleteFromHotSyncList(item._id)
                         'If form is hidden from view it is shown
                         'and a msgbox popup is shown
                         If Me.Visible = False Or Me.WindowState = FormWindowState.Minimized Then
@@ -52,13 +52,13 @@ Partial Public Class frmNewmain
                     End If
                     ' Scheduled runs take this order: remove the grid row, write the next run
                     ' date, drop the job from transferringItemsHOT, then reload every remote view.
-                    If str1._action = "Scheduled" Then
+                    If item._action = "Scheduled" Then
                         'Update datagrid view with completed status
-                        UpdateDatagrid(str1._id, "COMPLETE", "Hot Sync")
+                        UpdateDatagrid(item._id, "COMPLETE", "Hot Sync")
                         'update the new run date in the list
-                        UpdateHotSyncSchedule(str1._id)
+                        UpdateHotSyncSchedule(item._id)
                         'remove from the active list
-                        transferringItemsHOT.Remove(str1)
+                        transferringItemsHOT.Remove(item)
                         'refresh the remote data from source
                         RefreshRemote()
                         ' An empty Tag means the list view has nothing loaded. Otherwise the same
@@ -76,11 +76,11 @@ Partial Public Class frmNewmain
                         Dim sf1 As New myMessagebox(resources1.GetString("s0027"), resources1.GetString("s0050"))
                         sf1.Show()
                     End If
-                ElseIf s = SyncStatus.ERROR Then
+                ElseIf status = SyncStatus.ERROR Then
                     'update the datagridview with Error Info
-                    UpdateDatagrid(str1._id, "ERROR", "Hot Sync")
+                    UpdateDatagrid(item._id, "ERROR", "Hot Sync")
                     'remove from the active list
-                    transferringItemsHOT.Remove(str1)
+                    transferringItemsHOT.Remove(item)
                     'refresh the remote data from source
                     RefreshRemote()
                     ' Same reload rule as on completion. An empty Tag skips Refreshdata.
@@ -106,7 +106,7 @@ Partial Public Class frmNewmain
                 ' Invoke is synchronous. The calling worker thread waits until the UI thread has
                 ' finished this method.
                 Dim d As New UpdateStatus(AddressOf Me.UpdateHotSyncStatus)
-                Me.Invoke(d, New Object() {str1, s})
+                Me.Invoke(d, New Object() {item, status})
             End If
         Catch ex As Exception
 
@@ -546,35 +546,35 @@ Partial Public Class frmNewmain
         da.Fill(dse)
 
         Dim freq As String
-        Dim Actionstr As String = ""
+        Dim NextDate As String = ""
         If dse.Tables(0).Rows.Count > 0 Then
             freq = dse.Tables(0).Rows(0)(2).ToString
             If freq = "Daily" Then
                 ' Assigning a Date to a String uses the current culture. With a midnight time it
                 ' keeps only the date, which matches the timer's ToShortDateString test. For
                 ' example, a run on 10 March stores 11 March.
-                Actionstr = Date.Now.Date.AddDays(1)
+                NextDate = Date.Now.Date.AddDays(1)
             ElseIf freq = "Week" Then
                 Dim val1 As Integer = Val(dse.Tables(0).Rows(0)(4).ToString)
                 ' Week always adds seven days from today.
                 Dim strdd As Date = Date.Now.Date.AddDays(7)
-                Actionstr = strdd.Date
+                NextDate = strdd.Date
             ElseIf freq = "Month" Then
                 ' AddMonths clamps to the month's last day. For example, 31 January becomes the
                 ' end of February.
                 Dim strdd As Date = Date.Now.Date.AddMonths(1)
-                Actionstr = strdd.Date
+                NextDate = strdd.Date
             ElseIf freq = "SelDay" Then
                 ' Column 6 holds the day gap. Val returns 0 for text that is not numeric, which
                 ' leaves the date at today.
                 Dim val1 As Integer = Val(dse.Tables(0).Rows(0)(6).ToString)
                 Dim strdd As Date = Date.Now.Date.AddDays(val1)
-                Actionstr = strdd.Date
+                NextDate = strdd.Date
             ElseIf freq = "Selected Date" Then
                 Dim strdd As Date = Date.Now.Date
-                Actionstr = strdd.Date
+                NextDate = strdd.Date
             Else
-                ' An unknown frequency leaves Actionstr empty. The stored run date then becomes
+                ' An unknown frequency leaves NextDate empty. The stored run date then becomes
                 ' empty and never equals a date in the timer.
                 freq = ""
             End If
@@ -584,9 +584,9 @@ Partial Public Class frmNewmain
             ' "Selected Date" is a one-off run. Status 'N' removes it from FillTask's Status='Y'
             ' query, so it never runs again.
             If freq = "Selected Date" Then
-                cmdate.CommandText = "update tbl_Backup set rundate='" & Actionstr & "',status='N' where ID=" & Slno & ""
+                cmdate.CommandText = "update tbl_Backup set rundate='" & NextDate & "',status='N' where ID=" & Slno & ""
             Else
-                cmdate.CommandText = "update tbl_Backup set rundate='" & Actionstr & "' where ID=" & Slno & ""
+                cmdate.CommandText = "update tbl_Backup set rundate='" & NextDate & "' where ID=" & Slno & ""
             End If
             ' The connection is opened here only when it is closed. It is closed again before
             ' FillTask refills through the adapter.

@@ -47,7 +47,7 @@ Partial Public Class frmNewmain
     Friend WithEvents tmrCheckMaximize As System.Windows.Forms.Timer
 
     ''' <summary>
-    ''' udpRDC, udp and udp1 are separate UdpClient instances, each owning its own socket, so
+    ''' udpRDC, udp and udpStorlink are separate UdpClient instances, each owning its own socket, so
     ''' closing one leaves the others open.
     ''' </summary>
     Dim udpRDC As UdpClient
@@ -71,7 +71,7 @@ Partial Public Class frmNewmain
     ''' DirectoryEntry is a Component, so WithEvents can bind only its Disposed event here.
     ''' </summary>
     Friend WithEvents DrComputer As System.DirectoryServices.DirectoryEntry
-    Dim udp1 As UdpClient
+    Dim udpStorlink As UdpClient
     Public trShowPB As Thread
     Private lvwColumnSorter As ListViewColumnSorter
     ''' <summary>

@@ -52,26 +52,26 @@ Partial Public Class frmNewmain
 
                 End Try
             Next
-            Dim DOmainexists As Boolean
-            ' Queries the share list by IP address; DOmainexists reports separately whether the
+            Dim DomainExists As Boolean
+            ' Queries the share list by IP address; DomainExists reports separately whether the
             ' device could be reached at all.
-            Dim tabl As DataTable = NetView.GetDomainList(lstdevice.SelectedItems(0).SubItems(1).Text, DOmainexists)
+            Dim tabl As DataTable = NetView.GetDomainList(lstdevice.SelectedItems(0).SubItems(1).Text, DomainExists)
             If tabl.Rows.Count = 0 Then
                 ' Login is offered only when there are no shares and the device was not reached;
                 ' an empty list from a reachable device still opens the page.
-                If DOmainexists = False Then
+                If DomainExists = False Then
                     If MessageBox.Show(resources1.GetString("s0010") & vbCrLf & resources1.GetString("s0011"), resources1.GetString("s0050"), MessageBoxButtons.YesNo) = DialogResult.Yes Then
-                        Dim T As New frmLogin
+                        Dim login As New frmLogin
 
-                        T.share = lstdevice.SelectedItems(0).SubItems(0).Text
-                        T.IP = lstdevice.SelectedItems(0).SubItems(1).Text
-                        T.hostname = lstdevice.SelectedItems(0).SubItems(0).Text
-                        T.ShowDialog()
+                        login.share = lstdevice.SelectedItems(0).SubItems(0).Text
+                        login.IP = lstdevice.SelectedItems(0).SubItems(1).Text
+                        login.hostname = lstdevice.SelectedItems(0).SubItems(0).Text
+                        login.ShowDialog()
                         ' After the login dialog the lookup is repeated with the host name rather
                         ' than the IP, and the connect stops if the device is still not reached.
-                        tabl = NetView.GetDomainList(lstdevice.SelectedItems(0).SubItems(0).Text, DOmainexists)
+                        tabl = NetView.GetDomainList(lstdevice.SelectedItems(0).SubItems(0).Text, DomainExists)
 
-                        If DOmainexists = False Then
+                        If DomainExists = False Then
                             MessageBox.Show(resources1.GetString("s0012"), resources1.GetString("s0050"), MessageBoxButtons.OK)
                             Exit Sub
                         End If
@@ -80,15 +80,15 @@ Partial Public Class frmNewmain
                 End If
             End If
 
-            Dim cd As New SybeRex.myNasControl
-            cd.Name = "c1"
+            Dim nas As New SybeRex.myNasControl
+            nas.Name = "c1"
             PageCount += 1
-            cd.Dock = DockStyle.Fill
+            nas.Dock = DockStyle.Fill
             ' The tab shows the trimmed host name and carries the IP address, while the control
             ' keeps both values for later use by the schedule button.
-            Dim tb1 As New TabPages.TabPage(lstdevice.SelectedItems(0).SubItems(0).Text.Trim, cd, lstdevice.SelectedItems(0).SubItems(1).Text)
-            cd.HostName = lstdevice.SelectedItems(0).SubItems(0).Text
-            cd.IP = lstdevice.SelectedItems(0).SubItems(1).Text
+            Dim tb1 As New TabPages.TabPage(lstdevice.SelectedItems(0).SubItems(0).Text.Trim, nas, lstdevice.SelectedItems(0).SubItems(1).Text)
+            nas.HostName = lstdevice.SelectedItems(0).SubItems(0).Text
+            nas.IP = lstdevice.SelectedItems(0).SubItems(1).Text
 
             ctlTabPages.Add(tb1)
 
@@ -277,15 +277,15 @@ Partial Public Class frmNewmain
                 ' Folders use image 0 and display only the last segment of a name that contains
                 ' backslashes.
                 If objects(3).ToString = "Folder" Then
-                    Dim stemp1 As String = ""
+                    Dim folderName As String = ""
                     Dim ln As ListViewItem
                     If objects(0).ToString.Contains("\") Then
                         strNames = objects(0).ToString.Split("\")
-                        stemp1 = strNames(strNames.Length - 1)
+                        folderName = strNames(strNames.Length - 1)
                     Else
-                        stemp1 = objects(0).ToString
+                        folderName = objects(0).ToString
                     End If
-                    ln = New ListViewItem(stemp1, 0)
+                    ln = New ListViewItem(folderName, 0)
 
                     ' The second column holds the full path, rebuilt as parent path plus backslash
                     ' plus name.
@@ -295,23 +295,23 @@ Partial Public Class frmNewmain
                     ln.SubItems.Add(objects(4).ToString)
                     dgvResult.Items.Add(ln)
                 Else
-                    Dim strexte As String = ""
+                    Dim extension As String = ""
                     Try
                         ' Takes the text from the last dot to the end, so "backup.tar.gz" gives
                         ' ".gz"; a name without a dot makes Substring fail, and the catch leaves
-                        ' strexte empty.
-                        strexte = objects(0).ToString.Substring(objects(0).ToString.LastIndexOf("."), objects(0).ToString.Length - (objects(0).ToString.LastIndexOf(".")))
+                        ' extension empty.
+                        extension = objects(0).ToString.Substring(objects(0).ToString.LastIndexOf("."), objects(0).ToString.Length - (objects(0).ToString.LastIndexOf(".")))
 
                     Catch ee As Exception
 
                     End Try
                     ' An empty extension falls back to the ".exe" icon.
-                    If strexte = "" Then
-                        strexte = ".exe"
+                    If extension = "" Then
+                        extension = ".exe"
                     Else
 
                     End If
-                    Dim FileIcon As Icon = clsIcon.GetDefaultIcon(strexte, clsIcon.IconSize.SmallIcon, "")
+                    Dim FileIcon As Icon = clsIcon.GetDefaultIcon(extension, clsIcon.IconSize.SmallIcon, "")
                     ' The new icon is appended at index Count, and the item below points to Count
                     ' - 1, which is that same image.
                     imgREmoteImage.Images.Add(imgREmoteImage.Images.Count, FileIcon.ToBitmap)
@@ -535,19 +535,19 @@ ByVal DestinationPath As String)
                     ' short date format that UpdateHotSyncSchedule writes.
                     If DateTime.Now.ToShortDateString = dshotsync.Tables(0).Rows(j).Item(10).ToString Then
                         If dshotsync.Tables(0).Rows(j).Item(11).ToString = str_time Then
-                            Dim Createbackup As hotSync = CreatehotSyncItem(dshotsync.Tables(0).Rows(j))
+                            Dim item As hotSync = CreatehotSyncItem(dshotsync.Tables(0).Rows(j))
                             ' The stored action is replaced with "Scheduled" for runs started by
                             ' the timer.
-                            Createbackup._action = "Scheduled"
+                            item._action = "Scheduled"
                             ' The progress grid row is source, destination, 0, run date, run time,
                             ' ID and the label "Hot Sync".
                             Dim data() As String = New String(6) {dshotsync.Tables(0).Rows(j).Item(0).ToString, dshotsync.Tables(0).Rows(j).Item(1).ToString, 0, dshotsync.Tables(0).Rows(j).Item(10).ToString, dshotsync.Tables(0).Rows(j).Item(11).ToString, dshotsync.Tables(0).Rows(j).Item(13).ToString, "Hot Sync"}
                             dtgbackupProcess.Rows.Add(data)
                             ' The started item is kept in transferringItemsHOT for the rest of the
                             ' run.
-                            transferringItemsHOT.Add(Createbackup)
+                            transferringItemsHOT.Add(item)
 
-                            Createbackup.Startbackup()
+                            item.Startbackup()
                         End If
                     End If
                 Next
@@ -560,26 +560,26 @@ ByVal DestinationPath As String)
     ''' </summary>
     Private Function CreatehotSyncItem(ByVal dr As DataRow) As hotSync
 
-        Dim cre As New hotSync
-        cre._id = dr(13).ToString
-        cre._source = dr(0).ToString
-        cre._Destination = dr(1).ToString
-        cre._Direction = dr(2).ToString
-        cre._action = dr(3).ToString
-        cre._FrequncyType = dr(4).ToString
-        cre._Daily = dr(5).ToString
-        cre._WeekDays = dr(6).ToString
-        cre._Monthly = dr(7).ToString
-        cre._AfterDay = dr(8).ToString
-        cre._SelectedDate = dr(9).ToString
-        cre._Rundate = dr(10).ToString
-        cre._RunTime = dr(11).ToString
-        cre._Suser = dr(14).ToString
-        cre._SPassword = dr(15).ToString
-        cre._Duser = dr(16).ToString
-        cre._DPassword = dr(17).ToString
-        cre.up = AddressOf UpdateHotSyncStatus
-        Return cre
+        Dim item As New hotSync
+        item._id = dr(13).ToString
+        item._source = dr(0).ToString
+        item._Destination = dr(1).ToString
+        item._Direction = dr(2).ToString
+        item._action = dr(3).ToString
+        item._FrequncyType = dr(4).ToString
+        item._Daily = dr(5).ToString
+        item._WeekDays = dr(6).ToString
+        item._Monthly = dr(7).ToString
+        item._AfterDay = dr(8).ToString
+        item._SelectedDate = dr(9).ToString
+        item._Rundate = dr(10).ToString
+        item._RunTime = dr(11).ToString
+        item._Suser = dr(14).ToString
+        item._SPassword = dr(15).ToString
+        item._Duser = dr(16).ToString
+        item._DPassword = dr(17).ToString
+        item.up = AddressOf UpdateHotSyncStatus
+        Return item
 
     End Function
 
@@ -595,51 +595,51 @@ ByVal DestinationPath As String)
 
         C.CommandText = "select * from tbl_HotSync where status='Y' and ID=@ID "
         C.Parameters.AddWithValue("@ID", Slno)
-        Dim DA9 As New Data.SQLite.SQLiteDataAdapter
-        DA9.SelectCommand = C
+        Dim SDA As New Data.SQLite.SQLiteDataAdapter
+        SDA.SelectCommand = C
         Dim DS As New Data.DataSet
-        DA9.Fill(DS)
-        Dim NExtDate As String = ""
+        SDA.Fill(DS)
+        Dim NextDate As String = ""
         If DS.Tables(0).Rows.Count > 0 Then
-            Dim AT As String = DS.Tables(0).Rows(0).Item(4).ToString
-            If AT = "Daily" Then
+            Dim freq As String = DS.Tables(0).Rows(0).Item(4).ToString
+            If freq = "Daily" Then
                 ' Assigning a midnight Date to a String gives only the short date text, which is
                 ' the form the timer compares against.
-                NExtDate = Date.Now.Date.AddDays(1)
-            ElseIf AT = "Week" Then
+                NextDate = Date.Now.Date.AddDays(1)
+            ElseIf freq = "Week" Then
                 ' Weekly runs move exactly seven days ahead.
                 Dim cnt As Integer = Val(DS.Tables(0).Rows(0).Item(6).ToString)
                 Dim dtr As Date = Date.Now.Date.AddDays(7)
-                NExtDate = dtr.Date
-            ElseIf AT = "Month" Then
+                NextDate = dtr.Date
+            ElseIf freq = "Month" Then
                 Dim dtr As Date = Date.Now.Date.AddMonths(1)
-                NExtDate = dtr.Date
-            ElseIf AT = "SelDay" Then
+                NextDate = dtr.Date
+            ElseIf freq = "SelDay" Then
                 ' SelDay uses the day count stored in column 8; for example, 3 sets the run date
                 ' three days from today, and a non-numeric value gives 0, which means today.
                 Dim cnt As Integer = Val(DS.Tables(0).Rows(0).Item(8).ToString)
 
                 Dim dtr As Date = Date.Now.Date.AddDays(cnt)
-                NExtDate = dtr.Date
-            ElseIf AT = "Selected Date" Then
+                NextDate = dtr.Date
+            ElseIf freq = "Selected Date" Then
                 Dim dtr As Date = Date.Now.Date
-                NExtDate = dtr.Date
+                NextDate = dtr.Date
             Else
 
                 ' For an unknown frequency type, the update below still runs, writing an empty run
                 ' date.
-                AT = ""
+                freq = ""
             End If
             Dim CT As New Data.SQLite.SQLiteCommand
             CT.Connection = cn
             CT.CommandType = Data.CommandType.Text
-            If AT = "Selected Date" Then
+            If freq = "Selected Date" Then
 
                 CT.CommandText = "update tbl_HotSync set rundate=@rundate,status='N' where ID=@ID"
             Else
                 CT.CommandText = "update tbl_HotSync set rundate=@rundate where ID=@ID"
             End If
-            CT.Parameters.AddWithValue("@rundate", NExtDate)
+            CT.Parameters.AddWithValue("@rundate", NextDate)
             CT.Parameters.AddWithValue("@ID", Slno)
 
             If cn.State = ConnectionState.Closed Then

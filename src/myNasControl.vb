@@ -64,8 +64,8 @@ Public Class myNasControl
             BIt.RunStatus = "Manual"
             BIt.CopyFlag_SameLoc = (String.Compare(target & "\" & Path.GetFileName(filepath), filepath, True) = 0)
             BIt.delegateUpdateStatus = AddressOf main.UpdateProgress
-            Dim objlVi() As String = {BIt.SourcePath, BIt.DestinationPath, 0, "", "", 0, "Advance Backup"}
-            main.dtgbackupProcess.Rows.Add(objlVi)
+            Dim row() As String = {BIt.SourcePath, BIt.DestinationPath, 0, "", "", 0, "Advance Backup"}
+            main.dtgbackupProcess.Rows.Add(row)
             transferringItemsADB.Add(BIt)
             BIt.StartManualbackup()
         Next

@@ -129,7 +129,7 @@ Public Class Harness
 
     Public Sub Dispose() Implements IDisposable.Dispose
         watcher.Stop()
-        For Each name As String In {"udpRDC", "udp", "udp1"}
+        For Each name As String In {"udpRDC", "udp", "udpStorlink"}
             Dim client As Net.Sockets.UdpClient = Field(name)
             If client IsNot Nothing Then client.Close()
         Next

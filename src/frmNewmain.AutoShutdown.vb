@@ -187,9 +187,8 @@ Partial Public Class frmNewmain
 
     Private Sub tmrCheckMaximize_Tick(ByVal sender As System.Object, _
                                              ByVal e As System.EventArgs) Handles tmrCheckMaximize.Tick
-        ' WindowState is compared as text with 1, which is FormWindowState.Minimized, so the check
-        ' runs only while the window is minimized.
-        If String.Compare(WindowState, 1) = 0 Then
+        ' The check runs only while the window is minimized.
+        If WindowState = FormWindowState.Minimized Then
             ' The timer is paused during the database work and restarted afterwards, so ticks
             ' cannot overlap while the query runs.
             tmrCheckMaximize.Stop()

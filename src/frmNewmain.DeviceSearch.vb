@@ -422,7 +422,6 @@ L0:
         Dim ItemHostNm As String
         Dim AddressIP As IPHostEntry
         Dim aItem As ListViewItem
-        Dim strItem As String
         Dim Item2 As ListViewItem
         Dim MacA As String
         Dim arrItem1() As String
@@ -437,7 +436,7 @@ L0:
                 End While
                 ' An output of 1 means the ping succeeded. Any failure inside this iteration, such
                 ' as name resolution throwing, skips only that address.
-                If CInt(temp.m_oOutput.ToString) = 1 Then
+                If CInt(temp.m_oOutput) = 1 Then
                     ItemHost = temp.m_pInput(0).ToString
                     AddressIP = Dns.Resolve(ItemHost)
                     ItemHostNm = AddressIP.HostName
@@ -573,12 +572,11 @@ L0:
     ''' as an unknown host name, gives 0.
     ''' </summary>
     Public Shared Function CheckStatus(ByVal hostname As String) As Integer
-        Dim hostName2 As String = hostname
         Try
             Application.DoEvents()
 
             Dim pingSender As Ping = New Ping()
-            Dim reply As PingReply = pingSender.Send(hostName2, 10)
+            Dim reply As PingReply = pingSender.Send(hostname, 10)
 
             If reply.Status = IPStatus.Success Then
                 Return 1

@@ -367,11 +367,10 @@ Partial Public Class frmNewmain
                 End If
                 ' The two-element array becomes Invoke's argument list, so ip and host reach the
                 ' delegate as two separate parameters.
-                Dim bo(1) As Object
-                bo(0) = ip
-                bo(1) = host
-                Dim box = bo
-                Me.Invoke(Me.safeAddDevice, box)
+                Dim args(1) As Object
+                args(0) = ip
+                args(1) = host
+                Me.Invoke(Me.safeAddDevice, args)
             End While
 
 
@@ -701,7 +700,7 @@ Partial Public Class frmNewmain
 
         If Not fileList Is Nothing Then
             'create the DataObject for this operation
-            Dim clipData As Object = New DataObject(DataFormats.FileDrop, fileList)
+            Dim clipData As New DataObject(DataFormats.FileDrop, fileList)
             'create the DropEffect memory stream with the effect that we want
             Dim dropEffect = New MemoryStream(4)
 
@@ -717,7 +716,6 @@ Partial Public Class frmNewmain
 
             dropEffect.Write(moveEffect, 0, moveEffect.Length)
 
-            ' clipData is declared As Object, so SetData is resolved late at run time.
             clipData.SetData("Preferred DropEffect", dropEffect)
 
             Clipboard.SetDataObject(clipData)

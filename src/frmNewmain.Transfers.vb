@@ -557,22 +557,18 @@ Partial Public Class frmNewmain
             ElseIf freq = "Week" Then
                 Dim val1 As Integer = Val(dse.Tables(0).Rows(0)(4).ToString)
                 ' Week always adds seven days from today.
-                Dim strdd As Date = Date.Now.Date.AddDays(7)
-                NextDate = strdd.Date
+                NextDate = Date.Now.Date.AddDays(7)
             ElseIf freq = "Month" Then
                 ' AddMonths clamps to the month's last day. For example, 31 January becomes the
                 ' end of February.
-                Dim strdd As Date = Date.Now.Date.AddMonths(1)
-                NextDate = strdd.Date
+                NextDate = Date.Now.Date.AddMonths(1)
             ElseIf freq = "SelDay" Then
                 ' Column 6 holds the day gap. Val returns 0 for text that is not numeric, which
                 ' leaves the date at today.
                 Dim val1 As Integer = Val(dse.Tables(0).Rows(0)(6).ToString)
-                Dim strdd As Date = Date.Now.Date.AddDays(val1)
-                NextDate = strdd.Date
+                NextDate = Date.Now.Date.AddDays(val1)
             ElseIf freq = "Selected Date" Then
-                Dim strdd As Date = Date.Now.Date
-                NextDate = strdd.Date
+                NextDate = Date.Now.Date
             Else
                 ' An unknown frequency leaves NextDate empty. The stored run date then becomes
                 ' empty and never equals a date in the timer.

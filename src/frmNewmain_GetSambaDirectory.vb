@@ -21,18 +21,18 @@ Partial Public Class frmNewmain
             Dim pdevice As New Net.NetworkInformation.Ping
             Try
                 ' Pings the IP address first and then the host name, so a device that answers by
-                ' address but fails name resolution is reported separately; the numeric IPStatus
-                ' is shown through the "+ 0" conversion.
+                ' address but fails name resolution is reported separately; the IPStatus is shown
+                ' as its number.
                 pIP = pdevice.Send(lstdevice.SelectedItems(0).SubItems(1).Text)
                 If pIP.Status = Net.NetworkInformation.IPStatus.Success Then
                     pHostname = pdevice.Send(lstdevice.SelectedItems(0).SubItems(0).Text)
                     If pHostname.Status = Net.NetworkInformation.IPStatus.Success Then
                     Else
-                        MessageBox.Show(resources1.GetString("s0007") & lstdevice.SelectedItems(0).SubItems(0).Text & " " & (pHostname.Status + 0), resources1.GetString("s0050"))
+                        MessageBox.Show(resources1.GetString("s0007") & lstdevice.SelectedItems(0).SubItems(0).Text & " " & pHostname.Status, resources1.GetString("s0050"))
                         Exit Sub
                     End If
                 Else
-                    MessageBox.Show(resources1.GetString("s0008") & lstdevice.SelectedItems(0).SubItems(1).Text & " " & (pIP.Status + 0), resources1.GetString("s0050"))
+                    MessageBox.Show(resources1.GetString("s0008") & lstdevice.SelectedItems(0).SubItems(1).Text & " " & pIP.Status, resources1.GetString("s0050"))
                     Exit Sub
                 End If
 
@@ -244,7 +244,7 @@ Partial Public Class frmNewmain
 
             Dim reg As New Security.Permissions.RegistryPermission(Security.Permissions.RegistryPermissionAccess.Read, "\\HKEY_CLASSES_ROOT")
             Dim regKey As Microsoft.Win32.RegistryKey = Registry.ClassesRoot
-            Dim fi As Object = New FileInfo(filepath)
+            Dim fi As New FileInfo(filepath)
             Dim ext As String = LCase(fi.Extension)
             Dim keys As Microsoft.Win32.RegistryKey = Nothing
             Dim subkey As Microsoft.Win32.RegistryKey = Nothing
@@ -319,8 +319,7 @@ Partial Public Class frmNewmain
                     i.SubItems.Add(objects(1).ToString & "\" & objects(0).ToString)
                     ' Turns the raw byte count from RefreshDataThread into the readable size shown
                     ' in the list.
-                    Dim mize As String = SetBytes(objects(2).ToString)
-                    i.SubItems.Add(mize)
+                    i.SubItems.Add(SetBytes(objects(2).ToString))
                     i.SubItems.Add(objects(3).ToString)
                     i.SubItems.Add(objects(4).ToString)
                     dgvResult.Items.Add(i)
@@ -363,20 +362,18 @@ ByVal DestinationPath As String)
 
         Dim di As DirectoryInfo
         Dim fi As FileInfo
-        Dim destpath As String = DestinationPath
-
-        If Not Directory.Exists(destpath) Then
-            Directory.CreateDirectory(destpath)
+        If Not Directory.Exists(DestinationPath) Then
+            Directory.CreateDirectory(DestinationPath)
         End If
 
         For Each fi In DirectoryToCopy.GetFiles
             ' Each file is copied through FileCopy, so a file that fails to copy is skipped
             ' without stopping the rest of the tree.
-            FileCopy(fi.FullName, destpath & Path.DirectorySeparatorChar & fi.Name)
+            FileCopy(fi.FullName, DestinationPath & Path.DirectorySeparatorChar & fi.Name)
         Next
 
         For Each di In DirectoryToCopy.GetDirectories
-            CopyDirectory(di, destpath & Path.DirectorySeparatorChar & di.Name)
+            CopyDirectory(di, DestinationPath & Path.DirectorySeparatorChar & di.Name)
         Next
 
     End Sub
@@ -609,21 +606,17 @@ ByVal DestinationPath As String)
             ElseIf freq = "Week" Then
                 ' Weekly runs move exactly seven days ahead.
                 Dim cnt As Integer = Val(DS.Tables(0).Rows(0).Item(6).ToString)
-                Dim dtr As Date = Date.Now.Date.AddDays(7)
-                NextDate = dtr.Date
+                NextDate = Date.Now.Date.AddDays(7)
             ElseIf freq = "Month" Then
-                Dim dtr As Date = Date.Now.Date.AddMonths(1)
-                NextDate = dtr.Date
+                NextDate = Date.Now.Date.AddMonths(1)
             ElseIf freq = "SelDay" Then
                 ' SelDay uses the day count stored in column 8; for example, 3 sets the run date
                 ' three days from today, and a non-numeric value gives 0, which means today.
                 Dim cnt As Integer = Val(DS.Tables(0).Rows(0).Item(8).ToString)
 
-                Dim dtr As Date = Date.Now.Date.AddDays(cnt)
-                NextDate = dtr.Date
+                NextDate = Date.Now.Date.AddDays(cnt)
             ElseIf freq = "Selected Date" Then
-                Dim dtr As Date = Date.Now.Date
-                NextDate = dtr.Date
+                NextDate = Date.Now.Date
             Else
 
                 ' For an unknown frequency type, the update below still runs, writing an empty run
